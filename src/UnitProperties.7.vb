@@ -21,7 +21,7 @@ Partial Public Class UnitProperties
         formUnitPick.Text = $"选择{IIf(ifParent, "义父母", String.Empty)}角色/NPC"
 
         Dim listUnitPick As ListBox
-        Dim cboreleload As FelliLossComboBox
+        Dim cboreleload As ElriVelComboBox
         listUnitPick = New ListBox With {.Size = New Size(formUnitPick.ClientRectangle.Width, 234), .Location = New Point(0, 0), .Name = "UnitPick", .BorderStyle = BorderStyle.None}
         If ifParent = True Then
             listUnitPick.Items.Add("无")
@@ -36,7 +36,7 @@ Partial Public Class UnitProperties
         Dim DictUnit As New Dictionary(Of String, String)
         AddHandler listUnitPick.DrawItem, AddressOf modMain.LB_DrawItem
 
-        cboreleload = New FelliLossComboBox With {.Size = New Size(formUnitPick.ClientRectangle.Width, 29), .Location = New Point(0, listUnitPick.Height + 2)}
+        cboreleload = New ElriVelComboBox With {.Size = New Size(formUnitPick.ClientRectangle.Width, 29), .Location = New Point(0, listUnitPick.Height + 2)}
 
         Dim BtnTemp As Button
         BtnTemp = New Button With {.Text = "确定", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point(0, cboreleload.Top + cboreleload.Height + 2)}
