@@ -371,6 +371,33 @@ Public Class SkillInfo
         End If
     End Sub
 
+    ''' <summary>
+    ''' 技能记录是否已建立：类型与功法均已选择。记录按当前选择重建，因为选第一项时不会触发EnsureModify
+    ''' </summary>
+    Public Function SkillUsing() As Boolean
+        If cbSkillType.SelectedIndex < 0 Then Return False
+        If cbSkillName.SelectedIndex < 0 Then Return False
+        EnsureModify()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' 技能必需的项目是否已全部设置：类型、功法、境界均已选择，且至少一个词条有整数参悟值
+    ''' </summary>
+    Public Function ValidateFinal() As Boolean
+        If cbSkillType.SelectedIndex < 0 Then Return False
+        If cbSkillName.SelectedIndex < 0 Then Return False
+        ' EnsureModify stores grade 1 when none is chosen, so the box itself is checked.
+        If cbSkillLevel.SelectedIndex < 0 Then Return False
+        ' The record needs at least one attribute (box index above 0, 【无】 is skipped) and its
+        ' value; a value that is not an integer would be stored as 100.
+        For i As Integer = 1 To 11
+            If CType(gbSkillInfo.Controls($"cbProper_{i}"), ComboBox).SelectedIndex > 0 AndAlso
+                Integer.TryParse(CType(gbSkillInfo.Controls($"tbExpProper{i}"), TextBox).Text, Nothing) Then Return True
+        Next
+        Return False
+    End Function
+
     Public Function GetEditSkillUUID() As String
         Return SkillUUID
     End Function
