@@ -171,10 +171,8 @@ Public Class SkillInfo
 
         For Each cb As ComboBox In GetAll(gbSkillInfo, GetType(ComboBox))
             AddHandler cb.SelectedIndexChanged, Sub()
-                                                    ' No selection and index 0 are ignored in every box,
-                                                    ' including type, name and grade, so picking the
-                                                    ' first entry records no change.
-                                                    If cb.SelectedIndex < 1 Then Return
+                                                    ' No selection is ignored in every box.
+                                                    If cb.SelectedIndex < 0 Then Return
                                                     If _IsInit = True Then Return
                                                     If _IsLoading = True Then Return
                                                     If _ProperLoading = True Then Return
@@ -372,13 +370,10 @@ Public Class SkillInfo
     End Sub
 
     ''' <summary>
-    ''' 技能记录是否已建立：类型与功法均已选择。记录按当前选择重建，因为选第一项时不会触发EnsureModify
+    ''' 技能记录是否已建立：类型与功法均已选择，EnsureModify已按选择生成记录
     ''' </summary>
     Public Function SkillUsing() As Boolean
-        If cbSkillType.SelectedIndex < 0 Then Return False
-        If cbSkillName.SelectedIndex < 0 Then Return False
-        EnsureModify()
-        Return True
+        Return cbSkillType.SelectedIndex >= 0 AndAlso cbSkillName.SelectedIndex >= 0 AndAlso ModifiedSkillData.Count > 0
     End Function
 
     ''' <summary>

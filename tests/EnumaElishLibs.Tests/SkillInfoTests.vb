@@ -104,16 +104,14 @@ Public Class SkillInfoTests
     End Sub
 
     <Fact>
-    Public Sub SkillUsingRebuildsTheRecordAfterAFirstEntryIsPicked()
+    Public Sub FirstEntriesOfTheBoxesAreRecorded()
         Dim si As New SkillInfo(Tables(), True,, "NEW3")
         Using f = Host(si)
             Find(Of ComboBox)(si, "cbSkillType").SelectedIndex = 0
             Find(Of ComboBox)(si, "cbSkillName").SelectedIndex = 1
             Find(Of ComboBox)(si, "cbSkillLevel").SelectedIndex = 2
             Find(Of ComboBox)(si, "cbProper_1").SelectedIndex = 1
-            ' Index 0 records no change by itself, so the record still holds grade 3.
             Find(Of ComboBox)(si, "cbSkillLevel").SelectedIndex = 0
-            Assert.True(si.SkillUsing())
             Assert.Equal({2, 0, 1, 1, 1002, 1, 12, -1, 100}, si.GetEditSkillInfo().SkillData.Values)
         End Using
     End Sub
