@@ -24,6 +24,10 @@ Public Class SysInfo
     ''' 宗门ID -> 名字；灵阁、特性、门规：ID -> 名字
     ''' </summary>
     Public Property GlobalSchoolNameList As New Dictionary(Of String, String)
+    ''' <summary>
+    ''' 宗门ID -> 宗门记录（allBuild中的一项）
+    ''' </summary>
+    Public Property GlobalSchoolInfoList As New Dictionary(Of String, SchoolInfo)
     Public Property GlobalSchoolFateList As New Dictionary(Of Integer, String)
     Public Property GlobalSchoolFeatureList As New Dictionary(Of Integer, String)
     Public Property GlobalSchoolRegulationList As New Dictionary(Of Integer, String)

@@ -1,3 +1,6 @@
+' Windows Forms under Mono runs on one thread: test classes that host controls must not run at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Hosts controls in a shown form as a caller does, finds their parts by name, and answers the
 ''' modal windows they open so that no test waits on one.
