@@ -468,7 +468,8 @@ Public Class NewSchoolProperties
         Dim textlist As List(Of String) = ProcessBigElderMenuText()
         ' Big-elder slots are posts 10 and 11, the same numbers ProcessBigElderMenuText labels.
         For index As Integer = 10 To 11
-            tsmi1_1.DropDownItems.Add(New ToolStripMenuItem(textlist(index - 10), Nothing, Sub(s, e) AddUnitToSchool(Roles.大长老, index)))
+            Dim post As Integer = index
+            tsmi1_1.DropDownItems.Add(New ToolStripMenuItem(textlist(index - 10), Nothing, Sub(s, e) AddUnitToSchool(Roles.大长老, post)))
         Next
         tsmi1.DropDownItems.Add(tsmi1_1)
 
@@ -478,7 +479,8 @@ Public Class NewSchoolProperties
         ' Elder posts run over the Departments values from 招贤堂 to 修筑堂, so textlistE index 0 is
         ' 招贤堂.
         For index As Integer = Departments.招贤堂 To Departments.修筑堂
-            tsmi1_2.DropDownItems.Add(New ToolStripMenuItem(textlistE(index - Departments.招贤堂), Nothing, Sub(s, e) AddUnitToSchool(Roles.长老, index)))
+            Dim post As Integer = index
+            tsmi1_2.DropDownItems.Add(New ToolStripMenuItem(textlistE(index - Departments.招贤堂), Nothing, Sub(s, e) AddUnitToSchool(Roles.长老, post)))
         Next
         tsmi1.DropDownItems.Add(tsmi1_2)
 
@@ -486,7 +488,8 @@ Public Class NewSchoolProperties
         For Each item As Integer In New List(Of Integer) From {Roles.内门弟子, Roles.核心弟子, Roles.弟子}
             Dim tsmi1_2_E_item As New ToolStripMenuItem With {.Text = System.Enum.GetName(GetType(Roles), item)}
             For item2 As Integer = Departments.招贤堂 To Departments.修筑堂
-                tsmi1_2_E_item.DropDownItems.Add(New ToolStripMenuItem(System.Enum.GetName(GetType(Departments), item2), Nothing, Sub(s, e) AddUnitToSchool(item, item2)))
+                Dim post As Integer = item2
+                tsmi1_2_E_item.DropDownItems.Add(New ToolStripMenuItem(System.Enum.GetName(GetType(Departments), item2), Nothing, Sub(s, e) AddUnitToSchool(item, post)))
             Next
             tsmi1.DropDownItems.Add(tsmi1_2_E_item)
         Next

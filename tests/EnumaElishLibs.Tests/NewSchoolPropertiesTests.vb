@@ -136,4 +136,46 @@ Public Class NewSchoolPropertiesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MenuPlacesPickedUnitsInPostsAndRemovesSelectedMembers()
+        Dim g = Save()
+        Dim sent As New List(Of Object())
+        Dim nsp = Loaded(g, sent)
+        Using f = Host(nsp)
+            nsp.SetInfomation(g, "s01")
+            Dim olv = nsp.olvSchoolUnitList
+            Dim before = Rows(nsp)
+            Dim seen = Answering(Sub() MenuClick(RightClickMenu(olv), "添加", "长老", "巡查堂"), Press("取消"))
+            Assert.StartsWith("创世:", seen(1))
+            Assert.Equal(before, Rows(nsp))
+
+            Answering(Sub() MenuClick(RightClickMenu(olv), "添加", "长老", "巡查堂"), Pick("散修辛"))
+            Answering(Sub() MenuClick(RightClickMenu(olv), "添加", "大长老", "大长老一，替换【大长老乙】"), Pick("道侣庚"))
+            Answering(Sub() MenuClick(RightClickMenu(olv), "添加", "核心弟子", "贮宝堂"), Pick("游侠壬"))
+            Assert.Equal({"宗主|无|宗主甲|男|元婴后期|否", "大长老|大长老一|道侣庚|女|练气中期|是", "大长老|大长老二|无|无|无|否", "长老|招贤堂|代长老丙|男|金丹初期|否",
+                "长老|巡查堂|散修辛|男|练气初期|否", "长老|外务堂|无|无|无|否", "长老|贮宝堂|无|无|无|否", "长老|修筑堂|无|无|无|否",
+                "核心弟子|巡查堂|核心丁|女|筑基中期|否", "核心弟子|贮宝堂|游侠壬|男|筑基后期|否", "内门弟子|外务堂|内门戊|男|筑基初期|否",
+                "弟子|招贤堂|外门己|女|练气后期|是", "弟子|招贤堂|大长老乙|女|金丹后期|否"}, Rows(nsp))
+
+            olv.SelectedIndex = 2
+            Dim menu = RightClickMenu(olv)
+            menu.Close()
+            Assert.Equal(1, menu.Items.Count)
+            For Each i In {2, 3, 4, 10}
+                olv.Items(i).Selected = True
+            Next
+            MenuClick(RightClickMenu(olv), "移除已选定的【4】个宗门成员")
+            Assert.Equal({"宗主甲", "道侣庚", "无", "无", "无", "无", "无", "无", "核心丁", "游侠壬", "外门己", "大长老乙"}, Rows(nsp).Select(Function(r) r.Split("|"c)(2)))
+
+            nsp.btnApplyModify.PerformClick()
+            Dim units As Dictionary(Of String, Integer) = sent.Single()(2)
+            Assert.Equal("ag0001=0 fr0001=1 in0001=0 lv0001=1 ne0001=0", String.Join(" ", units.OrderBy(Function(u) u.Key).Select(Function(u) $"{u.Key}={u.Value}")))
+            Dim copy As SchoolInfo = sent(0)(1)
+            Assert.Equal({"lv0001", "", "", "23"}, {copy.GetBigElderList()(0).UnitData.UnitID, copy.GetElderList()(0).UnitData.AgentUnitID, copy.GetElderList()(1).UnitData.UnitID, CStr(copy.UnitPosts("fr0001"))})
+            Assert.Equal({"ci0001", "fr0001"}, copy.NpcInherit)
+            Assert.Empty(copy.NpcIn)
+            Assert.Equal({"ou0001", "be0001"}, copy.NpcOut)
+        End Using
+    End Sub
+
 End Class

@@ -53,6 +53,42 @@ Public Module TestHelpers
         Return Sub(f) AllControls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
     End Function
 
+    ''' <summary>
+    ''' Picks the entry of the unit picker (a modal form with a ListBox named UnitPick) and presses 确定.
+    ''' </summary>
+    Public Function Pick(name As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim lb = Find(Of ListBox)(f, "UnitPick")
+                   lb.SelectedIndex = lb.Items.IndexOf(name)
+                   Press("确定")(f)
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' Right-clicks ctl as a user does (its OnMouseUp) and returns the ContextMenuStrip then shown,
+    ''' found in Mono's list of tool strips.
+    ''' </summary>
+    Public Function RightClickMenu(ctl As Control) As ContextMenuStrip
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(Control).GetMethod("OnMouseUp", flags).Invoke(ctl, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        Dim strips = CType(GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), List(Of WeakReference))
+        Return strips.Select(Function(w) TryCast(w.Target, ContextMenuStrip)).Last(Function(c) c IsNot Nothing AndAlso c.Visible)
+    End Function
+
+    ''' <summary>
+    ''' Clicks the menu item reached by the texts (each the start of an item's text), then closes the menu.
+    ''' </summary>
+    Public Sub MenuClick(menu As ContextMenuStrip, ParamArray path As String())
+        Dim items = menu.Items
+        Dim item As ToolStripItem = Nothing
+        For Each t In path
+            item = items.Cast(Of ToolStripItem).First(Function(i) i.Text.StartsWith(t))
+            If TypeOf item Is ToolStripMenuItem Then items = CType(item, ToolStripMenuItem).DropDownItems
+        Next
+        menu.Close()
+        item.PerformClick()
+    End Sub
+
     Public Function AllControls(root As Control) As IEnumerable(Of Control)
         Return root.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
