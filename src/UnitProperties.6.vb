@@ -544,9 +544,9 @@ Partial Public Class UnitProperties
             Case 12 '其他关系
                 If e.Node.Level = 1 Then
                     Dim idx As Integer = e.Node.Index
-                    tbRelationUUID.Text = CType(_RelationShip.OtherRelationships("d"), Newtonsoft.Json.Linq.JObject).Properties(idx).Name
+                    tbRelationUUID.Text = CType(_RelationShip.OtherRelationships("d"), Newtonsoft.Json.Linq.JObject).Properties()(idx).Name
                     tbRelationName.Text = GetRelationData(e.Node)
-                    tbRelationValue.Text = CType(_RelationShip.OtherRelationships("d"), Newtonsoft.Json.Linq.JObject).Properties(idx).Value
+                    tbRelationValue.Text = CType(_RelationShip.OtherRelationships("d"), Newtonsoft.Json.Linq.JObject).Properties()(idx).Value
 
                     tbRelationValue.Enabled = True
                     btnReplaceUnit.Enabled = True

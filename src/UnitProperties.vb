@@ -196,7 +196,12 @@ Partial Public Class UnitProperties
     ''' <summary>
     ''' Takes its starting value from _BaseInvSize when the control is constructed.
     ''' </summary>
+    ''' <summary>
+    ''' Bag slots of a unit without a storage ring.
+    ''' </summary>
+    Const _BaseInvSize As Integer = 40
     Dim _TotalInvSize As Integer = _BaseInvSize
+    Dim _School_Id As String
     Dim _Orginal_Grade_Index As Integer = 0
     Dim _Grade_Changed As Boolean = False
     Dim _Orginal_SH_Index As Integer = 0

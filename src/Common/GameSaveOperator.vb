@@ -41,7 +41,7 @@ Namespace Common
         End Function
 
         ''' <summary>
-        ''' 物品分类按ID首位：2丹药 3书籍 4装备 5材料 6踪迹 为0-4，其余（如货币）为5其他
+        ''' 物品分类按ID首位：2丹药 3书籍 4装备 5材料 6道具 为0-4，其余（如货币）为5其他
         ''' </summary>
         Public Function GetItemCata(itemId As Integer) As Integer
             Dim lead As Integer = AscW(CStr(Math.Abs(itemId))(0)) - AscW("0"c)
