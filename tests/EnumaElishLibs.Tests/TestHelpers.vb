@@ -21,7 +21,8 @@ Public Module TestHelpers
 
     ''' <summary>
     ''' Runs act while a timer answers each modal window it opens, in order, with the matching entry
-    ''' of answers; returns the texts of the windows that were answered.
+    ''' of answers (the topmost window first, when one opens over another); returns the texts of the
+    ''' windows that were answered.
     ''' </summary>
     Public Function Answering(act As Action, ParamArray answers As Action(Of Form)()) As List(Of String)
         Dim seen As New List(Of String)
@@ -29,12 +30,10 @@ Public Module TestHelpers
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If Not f.Modal OrElse Not f.Visible Then Continue For
-                    seen.Add(f.Text & ":" & String.Join("|", AllTexts(f)))
-                    If queue.Count = 0 Then f.Close() : Continue For
-                    queue.Dequeue()(f)
-                Next
+                Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                If f Is Nothing Then Return
+                seen.Add(f.Text & ":" & String.Join("|", AllTexts(f)))
+                If queue.Count = 0 Then f.Close() Else queue.Dequeue()(f)
             End Sub
         timer.Start()
         Try
