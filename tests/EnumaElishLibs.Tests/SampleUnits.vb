@@ -35,6 +35,15 @@ Public Module SampleUnits
         Return info.JObjects(GetDataOrgFilenameIndex("DataUnit"))("allUnit")(uuid)
     End Function
 
+    ''' <summary>
+    ''' Double-clicks a cell of a list view as a user does (its OnMouseDoubleClick at the cell).
+    ''' </summary>
+    Public Sub DoubleClickCell(lv As ListView, row As Integer, col As Integer)
+        Dim cell As Rectangle = lv.Items(row).SubItems(col).Bounds
+        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(lv, {New MouseEventArgs(MouseButtons.Left, 2, cell.X + 3, cell.Y + 3, 0)})
+    End Sub
+
     Public Function ItemTexts(lv As ListView) As String()
         Return lv.Items.Cast(Of ListViewItem).Select(Function(i) String.Join(",", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToArray()
     End Function

@@ -92,8 +92,14 @@ Public Module TestHelpers
         Return root.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
+    ''' <summary>
+    ''' The texts a window shows: a message box's message (kept in a field of Mono's message box
+    ''' form) and its controls' texts.
+    ''' </summary>
     Private Function AllTexts(f As Form) As IEnumerable(Of String)
-        Return AllControls(f).Select(Function(c) c.Text).Where(Function(s) Not String.IsNullOrEmpty(s))
+        Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(message Is Nothing, {}, {CStr(message.GetValue(f))}).Concat(
+            AllControls(f).Select(Function(c) c.Text)).Where(Function(s) Not String.IsNullOrEmpty(s))
     End Function
 
 End Module
