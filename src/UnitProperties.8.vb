@@ -607,6 +607,7 @@ End Sub
         cbTaoistHeart.Enabled = chkIsTalent.Checked
         cbTaoistHeartGrade.Enabled = chkIsTalent.Checked
         If _IsOnInit = False Then
+            _Changed = True
             If chkIsTalent.Checked Then
                 If Not IsTalent And Not IsPlayer Then
                     MsgBox($"正在将普通NPC设置为天骄NPC。{Environment.NewLine}创世将会随机选择一个道心且设置为【道心初生】，{Environment.NewLine}同时将会激活对应境界逆天改命且均默认为【妖术入门】，{Environment.NewLine}切记一定要自行修改。", MsgBoxStyle.Exclamation, "创世")

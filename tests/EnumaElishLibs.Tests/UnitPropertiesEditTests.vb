@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class UnitPropertiesEditTests
 
-    Private Shared Function Ids(arr As JToken, Optional key As String = "q") As Integer()
+    Private Shared Function Ids(arr As IEnumerable(Of JToken), Optional key As String = "q") As Integer()
         Return arr.Select(Function(t) CInt(t(key))).ToArray()
     End Function
 
@@ -120,6 +120,112 @@ Public Class UnitPropertiesEditTests
         Using f = Open(info, Player, up)
             Assert.Equal({"坚毅", "道心大成", "正直", "女", "读书", "99", "女", "120", "200"},
                 {up.cbTaoistHeart, up.cbTaoistHeartGrade, up.q_f, up.cbGender, up.q_qv_2, up.e_w, up.cbBattleAppearanceGender, up.tbCurrX, up.tbCurrY}.Select(Function(c) c.Text))
+        End Using
+    End Sub
+
+    Private Shared Sub AddItem(up As UnitProperties, page As Integer, row As Integer, amount As String, button As Button)
+        up.tcItemCata.SelectedIndex = page
+        CType(up.tcItemCata.TabPages(page).Controls(0), ListBox).SelectedIndex = row
+        up.tbAddItemAmount.Text = amount
+        button.PerformClick()
+    End Sub
+
+    Private Shared Sub EditAmount(up As UnitProperties, lv As ListView, row As Integer, amount As String)
+        DoubleClickCell(lv, row, 1)
+        Dim editor = up.Controls.Find(If(lv Is up.lvStorageItems, "tbEditStorageAmount", "tbEditInventoryAmount"), True).Single()
+        editor.Text = amount
+        lv.Focus()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Weapon(index As Integer) As Action(Of Form)
+        Return Sub(f)
+                   Find(Of ComboBox)(f, $"cbDHProper_{If(index < 0, 3, 1)}").SelectedIndex = Math.Abs(index)
+                   Press("确定")(f)
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub ItemsAndDaoSoulsReachInventoryAndStorage()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Open(info, Player, up)
+            up.tcMain.SelectedTab = up.tpItems
+            AddItem(up, 0, 1, "5", up.btnAddToInventory)
+            Dim refused = Answering(Sub() AddItem(up, 0, 1, "5", up.btnAddToInventory), Press("OK"))
+            Assert.Contains("已存在", refused.Single())
+            AddItem(up, 2, 3, "9", up.btnAddToInventory)
+            AddItem(up, 3, 1, "5", up.btnAddToStorage)
+            EditAmount(up, up.lvInventoryItems, 1, "7")
+            EditAmount(up, up.lvStorageItems, 0, "60")
+            Answering(Sub() up.btnAddDH.PerformClick(), Weapon(4))
+            Answering(Sub() DoubleClickCell(up.lvInventoryItems, 3, 0), Weapon(-5))
+            up.lvInventoryItems.Items(0).Selected = True
+            up.btnRemoveFromInventory.PerformClick()
+            up.lvStorageItems.Items(1).Selected = True
+            up.btnRemoveFromStorage.PerformClick()
+            Assert.Equal("背包(7/50): 双击数量即可修改", up.gbInventory.Text)
+            Apply(up)
+        End Using
+        Assert.Equal({"1,20001,7", "1,40001,1,100", "1,5082066,1,1,2,6,0", "2,11002,1", "1,20002,5", "1,40101,1,100,100", "1,5082066,1,5,1,1,0"},
+            Unit(info, Player)("z")("allProps").Select(Function(i) String.Join(",", i("w"))))
+        Assert.Equal({"1,50001,60", "1,10011,9", "1,50002,5"},
+            info.JObjects(GetDataOrgFilenameIndex("DataBuildTown"))("allProps").Select(Function(i) String.Join(",", i("w"))))
+        Using f = Open(info, Player, up)
+            Assert.Equal({"聚气丹,7", "储物戒指,1", "道魂【刀】【枪,指】,1", "功法,1", "筑基丹,5", "青锋剑,1", "道魂【掌】【刀,刀】,1"}, ItemTexts(up.lvInventoryItems))
+            Assert.Equal({"灵草,60", "贡献点,9", "玄铁,5"}, ItemTexts(up.lvStorageItems))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WorldDataOfThePlayerReachesTheWorld()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Dim world = info.JObjects(GetDataOrgFilenameIndex("DataWorld"))
+        Using f = Open(info, Player, up)
+            up.tbPlayerView.Text = "12"
+            up.cbDifficulty.SelectedIndex = 3
+            up.rb_animaWeapon_2.Checked = True
+            up.cbEyeDamaged.Checked = True
+            up.tcMain.SelectedTab = up.tpSkills
+            Assert.Contains("成功", Answering(Sub() up.btnAllExSkill.PerformClick(), Press("OK")).Single())
+            Assert.Equal(DataOperator.GetAllPillFormula(), world("pillFormulas"))
+            Assert.Equal(DataOperator.GetAllArtistrySkill(), world("allArtistrySkillID"))
+            Apply(up)
+        End Using
+        Assert.Equal({"12", "4", "2", "True"}, {world("playerView"), world("gameLevel"), world("animaWeapons")(0), world("godEyeData")("isDamage")}.Select(Function(t) t.ToString()))
+        Using f = Open(info, Player, up)
+            Assert.True(up.rb_animaWeapon_2.Checked AndAlso up.cbEyeDamaged.Checked)
+            Assert.Equal({"12", "极难"}, {up.tbPlayerView.Text, up.cbDifficulty.Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlainNPCMadeTalentedAndBack()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Dim u = Unit(info, Plain)
+        Using f = Open(info, Plain, up)
+            Dim warned = Answering(Sub() up.chkIsTalent.Checked = True, Press("OK"))
+            Assert.Contains("道心初生", warned.Single())
+            Assert.Equal({"700001 - 妖术入门", "700001 - 妖术入门"}, Slots(up))
+            Assert.Equal("道心初生", up.cbTaoistHeartGrade.Text)
+            Apply(up)
+        End Using
+        Dim heart As Integer = u("qe")("y")
+        Assert.Equal({2, 3}, {CInt(u("qe")("u")), CInt(u("qe")("h"))})
+        Assert.Equal({700001, 700001}, Ids(u("qr").Children(Of JProperty).Select(Function(p) p.Value), "luck"))
+        Assert.Equal({1003, 9001, 9101, 9102, 9200 + heart, 700001, 700001}, Ids(u("q")("qn")))
+        Using f = Open(info, Plain, up)
+            Assert.True(up.chkIsTalent.Checked AndAlso up.rbUnitType_2.Checked)
+            Assert.Equal(info.IDTaoistHeartInfo(heart), up.cbTaoistHeart.Text)
+            Assert.Equal(2, Slots(up).Length)
+            Answering(Sub() up.chkIsTalent.Checked = False, Press("OK"))
+            Assert.Empty(Slots(up))
+            Apply(up)
+        End Using
+        Assert.Equal({0, 0, 0}, {CInt(u("qe")("u")), CInt(u("qe")("y")), CInt(u("qe")("h"))})
+        Assert.Empty(u("qr"))
+        Assert.Equal({1003}, Ids(u("q")("qn")))
+        Using f = Open(info, Plain, up)
+            Assert.False(up.chkIsTalent.Checked)
         End Using
     End Sub
 
