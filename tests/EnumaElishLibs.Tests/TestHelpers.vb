@@ -53,6 +53,25 @@ Public Module TestHelpers
     End Function
 
     ''' <summary>
+    ''' Runs answer from the window's own message loop rather than inside the timer's tick, so that
+    ''' a modal window it opens (a refusal over a dialog) is answered in turn: Mono's timer does not
+    ''' tick again while its tick runs.
+    ''' </summary>
+    Public Function Later(answer As Action(Of Form)) As Action(Of Form)
+        Return Sub(f) f.BeginInvoke(Sub() answer(f))
+    End Function
+
+    ''' <summary>
+    ''' Adds the text of a message box (Mono's form keeps it in msgbox_text) to said, then answers it.
+    ''' </summary>
+    Public Function Noting(said As List(Of String), answer As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   said.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                   answer(f)
+               End Sub
+    End Function
+
+    ''' <summary>
     ''' Picks the entry of the unit picker (a modal form with a ListBox named UnitPick) and presses 确定.
     ''' </summary>
     Public Function Pick(name As String) As Action(Of Form)

@@ -1,0 +1,113 @@
+''' <summary>
+''' The relation page of UnitProperties on the sample save: an edit writes the other unit's record
+''' (allUnit.&lt;other&gt;.x) at once, Apply writes this unit's record and the marks, and a reload
+''' shows them. The player's bonds stay out of the other's bond book "d" (ReplaceRelation drops them).
+''' </summary>
+Public Class UnitPropertiesRelationTests
+
+    Private Shared Function X(info As SysInfo, uuid As String) As JObject
+        Return Unit(info, uuid)("x")
+    End Function
+
+    Private Shared Function Ids(t As JToken) As String()
+        Return t.Values(Of String)().ToArray()
+    End Function
+
+    Private Shared Function Names(up As UnitProperties, root As Integer) As String()
+        Return up.tvRelationship.Nodes(root).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
+    End Function
+
+    Private Shared Function Opened(info As SysInfo, uuid As String, ByRef up As UnitProperties) As Form
+        Dim f = Open(info, uuid, up)
+        up.tcMain.SelectedTab = up.tpRelation
+        Return f
+    End Function
+
+    Private Shared Sub AddTo(up As UnitProperties, root As Integer, ParamArray answers As Action(Of Form)())
+        up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(root)
+        Answering(Sub() up.tsmiAddRelation.PerformClick(), answers)
+    End Sub
+
+    <Fact>
+    Public Sub PlayerAddsALoverAndAStudent()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, Player, up)
+            AddTo(up, 8, Pick("林清"))
+            AddTo(up, 10, Pick("许知意"))
+            Assert.Equal({Player}, Ids(X(info, "d00004")("Lover")))
+            Assert.Null(X(info, "d00004")("OtherRelationships")("d")(Player))
+            Assert.Equal({Player}, Ids(X(info, "f00006")("Master")))
+            Assert.Equal(2, Apply(up).Count)
+        End Using
+        Dim mine = X(info, Player)
+        Assert.Equal({Talent, "d00004"}, Ids(mine("Lover")))
+        Assert.Equal({"f00006"}, Ids(mine("Student")))
+        Assert.Equal("{""b00002"":120,""c00003"":80,""d00004"":100,""f00006"":100}", mine("OtherRelationships")("d").ToString(Newtonsoft.Json.Formatting.None))
+        Using f = Opened(info, Player, up)
+            Assert.Equal({"苏晚晴", "林清"}, Names(up, 8))
+            Assert.Equal({"许知意"}, Names(up, 10))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlayerReplacesALoverAndTheBondMovesWithItsValue()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, Player, up)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(8).Nodes(0)
+            Answering(Sub() up.btnReplaceUnit.PerformClick(), Pick("林清"))
+            Assert.Empty(X(info, Talent)("Lover"))
+            Assert.Equal({Player}, Ids(X(info, "d00004")("Lover")))
+            Apply(up)
+        End Using
+        Assert.Equal({"d00004"}, Ids(X(info, Player)("Lover")))
+        Using f = Opened(info, Player, up)
+            Assert.Equal({"林清"}, Names(up, 8))
+            Assert.Equal({"林清:120", "陈默:80"}, Names(up, 12))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefusedOrCancelledAdditionsChangeNothing()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing, said As New List(Of String)
+        Dim save = info.JObjects(GetDataOrgFilenameIndex("DataUnit")).DeepClone()
+        Using f = Opened(info, Plain, up)
+            AddTo(up, 9, Pick("王青云"), Noting(said, Press("OK")))
+            AddTo(up, 7, Pick("苏晚晴"), Noting(said, Press("OK")))
+            AddTo(up, 12, Pick("林清"), Noting(said, Press("OK")))
+            AddTo(up, 10, Press("取消"))
+            Assert.Equal({"角色【王青云】已存在于其他关系中，修改终止", "禁止重婚", "已存在相同角色"}, said)
+            Assert.Empty(Apply(up))
+        End Using
+        Assert.True(JToken.DeepEquals(save, info.JObjects(GetDataOrgFilenameIndex("DataUnit"))))
+    End Sub
+
+    <Fact>
+    Public Sub EmptyEnemiesRootSelectsLikeAnyRoot()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, Player, up)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(12).Nodes(0)
+            Assert.True(up.btnReplaceUnit.Enabled AndAlso up.tbRelationValue.Enabled)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(13)
+            Assert.Empty(Names(up, 13))
+            Assert.False(up.btnReplaceUnit.Enabled OrElse up.tbRelationValue.Enabled)
+            Assert.Equal("", up.tbRelationUUID.Text & up.tbRelationName.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MarksReachTheWorld()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, Player, up)
+            Answering(Sub() up.btnAddMark.PerformClick(), Press("取消"))
+            Answering(Sub() up.btnAddMark.PerformClick(), Pick("苏晚晴"))
+            up.lbMarkUnits.SelectedIndex = 0
+            up.btnRemoveSelMark.PerformClick()
+            Assert.Equal(2, Apply(up).Count)
+        End Using
+        Assert.Equal({Talent}, Ids(info.JObjects(GetDataOrgFilenameIndex("DataWorld"))("marksUnitID")))
+        Using f = Opened(info, Player, up)
+            Assert.Equal({"苏晚晴"}, up.lbMarkUnits.Items.Cast(Of String))
+        End Using
+    End Sub
+
+End Class
