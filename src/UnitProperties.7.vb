@@ -393,10 +393,9 @@ Partial Public Class UnitProperties
     End Sub
 
     Private Sub RemoveDestUnitNowRelation(DestUnit As String)
-        'Checked 判断正确。2020年10月19日
         Dim TempUnit As RelationShip = DataOperator.getProperty(JInfo.Item(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{DestUnit}.x").ToObject(Of RelationShip)
 
-        If CheckContainsKey(CType(TempUnit.OtherRelationships("d"), JObject), $"{_UnitIdentity}") = False Then
+        If CheckContainsKey(CType(TempUnit.OtherRelationships("d"), JObject), $"{_UnitIdentity}") Then
             CType(TempUnit.OtherRelationships("d"), JObject).Remove($"{_UnitIdentity}")
             ReplaceRelation(DestUnit, TempUnit)
         End If

@@ -67,6 +67,24 @@ Public Class UnitPropertiesRelationTests
     End Sub
 
     <Fact>
+    Public Sub NPCRemovesItsSpouseFromTheSpouseRecordAndBondBook()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, Plain, up)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(7).Nodes(0)
+            Answering(Sub() up.tsmiRemoveRelation.PerformClick(), Press("No"))
+            Assert.Equal(Plain, CStr(X(info, "d00004")("Married")))
+            Answering(Sub() up.tsmiRemoveRelation.PerformClick(), Press("Yes"))
+            Assert.Equal("", CStr(X(info, "d00004")("Married")))
+            Assert.Null(X(info, "d00004")("OtherRelationships")("d")(Plain))
+            Apply(up)
+        End Using
+        Assert.Equal("", CStr(X(info, Plain)("Married")))
+        Using f = Opened(info, Plain, up)
+            Assert.Equal({""}, Names(up, 7))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RefusedOrCancelledAdditionsChangeNothing()
         Dim info = SampleInfo(), up As UnitProperties = Nothing, said As New List(Of String)
         Dim save = info.JObjects(GetDataOrgFilenameIndex("DataUnit")).DeepClone()
