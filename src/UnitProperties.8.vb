@@ -231,7 +231,7 @@ Partial Public Class UnitProperties
                     R.ParentBack.Add($"{_UnitIdentity}")
                 End If
             Else
-                If Not R.Parent.IndexOf($"{_UnitIdentity}") = -1 Then
+                If R.Parent.IndexOf($"{_UnitIdentity}") = -1 Then
                     ChangeUnitParent(R)
                 End If
             End If

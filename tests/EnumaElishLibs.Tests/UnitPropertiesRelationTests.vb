@@ -85,6 +85,23 @@ Public Class UnitPropertiesRelationTests
     End Sub
 
     <Fact>
+    Public Sub NPCReplacesAChildWhoTakesItAsParent()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, "f00006", up)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(1).Nodes(0)
+            Answering(Sub() up.btnReplaceUnit.PerformClick(), Pick("林清"))
+            Assert.DoesNotContain("f00006", Ids(X(info, Talent)("Parent")))
+            Assert.Contains("f00006", Ids(X(info, "d00004")("Parent")))
+            Assert.Equal(100, CInt(X(info, "d00004")("OtherRelationships")("d")("f00006")))
+            Apply(up)
+        End Using
+        Assert.Equal({"d00004"}, Ids(X(info, "f00006")("Children")))
+        Using f = Opened(info, "f00006", up)
+            Assert.Equal({"林清"}, Names(up, 1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RefusedOrCancelledAdditionsChangeNothing()
         Dim info = SampleInfo(), up As UnitProperties = Nothing, said As New List(Of String)
         Dim save = info.JObjects(GetDataOrgFilenameIndex("DataUnit")).DeepClone()
