@@ -62,11 +62,11 @@ Public Module TestHelpers
     End Function
 
     ''' <summary>
-    ''' Adds the text of a message box (Mono's form keeps it in msgbox_text) to said, then answers it.
+    ''' Adds the text of a message box to said, then answers it.
     ''' </summary>
     Public Function Noting(said As List(Of String), answer As Action(Of Form)) As Action(Of Form)
         Return Sub(f)
-                   said.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                   said.Add(MessageText(f))
                    answer(f)
                End Sub
     End Function
@@ -112,13 +112,18 @@ Public Module TestHelpers
     End Function
 
     ''' <summary>
-    ''' The texts a window shows: a message box's message (kept in a field of Mono's message box
-    ''' form) and its controls' texts.
+    ''' A message box's message, which Mono's message box form keeps in a field; Nothing for other
+    ''' windows.
+    ''' </summary>
+    Private Function MessageText(f As Form) As String
+        Return CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f))
+    End Function
+
+    ''' <summary>
+    ''' The texts a window shows: a message box's message and its controls' texts.
     ''' </summary>
     Private Function AllTexts(f As Form) As IEnumerable(Of String)
-        Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Return If(message Is Nothing, {}, {CStr(message.GetValue(f))}).Concat(
-            AllControls(f).Select(Function(c) c.Text)).Where(Function(s) Not String.IsNullOrEmpty(s))
+        Return {MessageText(f)}.Concat(AllControls(f).Select(Function(c) c.Text)).Where(Function(s) Not String.IsNullOrEmpty(s))
     End Function
 
 End Module
