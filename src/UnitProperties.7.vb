@@ -191,7 +191,7 @@ Partial Public Class UnitProperties
             Case 12
                 Dim NodeText As String() = _Editing_Relationship_Node.Text.Split(":")
                 If CheckContainsKey(_RelationShip.OtherRelationships("d"), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) = False Then
-                    ChangeNowRelation(NodeText(0), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                    ChangeNowRelation(_RelationShip.GetUUIDFromName(NodeText(0)), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
                 Else
                     MsgBox("已存在相同角色", vbOKOnly, "创世")
                     Return

@@ -67,6 +67,18 @@ Public Class UnitPropertiesRelationTests
     End Sub
 
     <Fact>
+    Public Sub ReplacedBondKeepsItsPlaceAndValue()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, Player, up)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(12).Nodes(1)
+            Answering(Sub() up.btnReplaceUnit.PerformClick(), Pick("周衍"))
+            Assert.Equal({"苏晚晴:120", "周衍:80"}, Names(up, 12))
+            Apply(up)
+        End Using
+        Assert.Equal("{""b00002"":120,""e00005"":80}", X(info, Player)("OtherRelationships")("d").ToString(Newtonsoft.Json.Formatting.None))
+    End Sub
+
+    <Fact>
     Public Sub NPCRemovesItsSpouseFromTheSpouseRecordAndBondBook()
         Dim info = SampleInfo(), up As UnitProperties = Nothing
         Using f = Opened(info, Plain, up)
