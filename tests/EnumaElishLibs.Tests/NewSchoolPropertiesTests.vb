@@ -78,8 +78,7 @@ Public Class NewSchoolPropertiesTests
         Using f = Host(nsp)
             nsp.SetInfomation(Save(), "s01")
             Dim at = nsp.olvSchoolUnitList.Items(1).Bounds.Location + New Size(30, 3)
-            GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                Invoke(nsp.olvSchoolUnitList, {New MouseEventArgs(MouseButtons.Left, 2, at.X, at.Y, 0)})
+            DoubleClick(nsp.olvSchoolUnitList, at.X, at.Y)
             Assert.Equal({"be0001"}, asked)
         End Using
     End Sub

@@ -36,15 +36,13 @@ Public Module SampleUnits
     End Function
 
     ''' <summary>
-    ''' Double-clicks a cell of a list view as a user does: scrolled into view, its
-    ''' OnMouseDoubleClick at the cell.
+    ''' Double-clicks a cell of a list view as a user does: scrolled into view, then at the cell.
     ''' </summary>
     Public Sub DoubleClickCell(lv As ListView, row As Integer, col As Integer)
         lv.TopItem = lv.Items(0)
         lv.EnsureVisible(row)
         Dim cell As Rectangle = lv.Items(row).SubItems(col).Bounds
-        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(lv, {New MouseEventArgs(MouseButtons.Left, 2, cell.X + 3, cell.Y + 3, 0)})
+        DoubleClick(lv, cell.X + 3, cell.Y + 3)
     End Sub
 
     Public Function ItemTexts(lv As ListView) As String()

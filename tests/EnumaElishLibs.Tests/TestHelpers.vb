@@ -83,6 +83,14 @@ Public Module TestHelpers
     End Function
 
     ''' <summary>
+    ''' Double-clicks ctl at a point as a user does (its OnMouseDoubleClick).
+    ''' </summary>
+    Public Sub DoubleClick(ctl As Control, x As Integer, y As Integer)
+        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 2, x, y, 0)})
+    End Sub
+
+    ''' <summary>
     ''' Right-clicks ctl as a user does (its OnMouseUp) and returns the ContextMenuStrip then shown,
     ''' found in Mono's list of tool strips.
     ''' </summary>

@@ -96,8 +96,7 @@ Public Class UnitPropertiesEditTests
             up.cbTaoistTitle.SelectedIndex = 2
             up.btnAddTaoistTitle.PerformClick()
             up.lbTaoistTitle.SelectedIndex = 2
-            GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                Invoke(up.lbTaoistTitle, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)})
+            DoubleClick(up.lbTaoistTitle, 5, 5)
             Assert.Equal({"青云子", "玄微真人", "★【逍遥散人】"}, up.lbTaoistTitle.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             up.q_f.SelectedIndex = 3
             up.cbGender.SelectedIndex = 1

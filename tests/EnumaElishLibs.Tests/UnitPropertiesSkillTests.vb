@@ -51,8 +51,7 @@ Public Class UnitPropertiesSkillTests
         Dim info = SampleInfo(), up As UnitProperties = Nothing, said As New List(Of String)
         Using f = Opened(info, up)
             up.lbSkills.SelectedIndex = 1
-            GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                Invoke(up.lbSkills, {New MouseEventArgs(MouseButtons.Left, 2, 5, 30, 0)})
+            DoubleClick(up.lbSkills, 5, 30)
             Assert.Equal("雷霆一击", Find(Of ComboBox)(up.siSkillInfo, "cbSkillName").Text)
             Find(Of ComboBox)(up.siSkillInfo, "cbSkillLevel").SelectedIndex = 9
             Answering(Sub() up.siSkillInfo.btnAcceptModify.PerformClick(), Noting(said, Press("OK")))
