@@ -13,6 +13,7 @@ Namespace Common
 
         Private ReadOnly RealmNames As String() = {"练气", "筑基", "金丹", "元婴", "化神", "炼虚", "合体", "大乘", "渡劫", "飞升"}
         Private ReadOnly StageNames As String() = {"初期", "中期", "后期"}
+        Private ReadOnly LevelNames As String() = (From realm In RealmNames From stage In StageNames Select realm & stage).ToArray()
 
         ''' <summary>
         ''' 储物戒指ID与其增加的背包格数
@@ -62,11 +63,11 @@ Namespace Common
         End Function
 
         Public Function GetLevelNameArray() As String()
-            Return (From realm In RealmNames From stage In StageNames Select realm & stage).ToArray()
+            Return LevelNames.ToArray()
         End Function
 
         Public Function GetLevelNameByLevelID(id As Integer) As String
-            Return GetLevelNameArray()(id - 1)
+            Return LevelNames(id - 1)
         End Function
 
     End Module
