@@ -11,7 +11,10 @@ Namespace Common
         ''' </summary>
         Private ReadOnly DataOrgFilenames As String() = {"DataUnit", "DataWorld", "CacheData", Nothing, Nothing, Nothing, Nothing, "DataBuildTown"}
 
-        Private ReadOnly RealmNames As String() = {"练气", "筑基", "金丹", "元婴", "化神", "炼虚", "合体", "大乘", "渡劫", "飞升"}
+        ''' <summary>
+        ''' 大境界即功法的境界
+        ''' </summary>
+        Private ReadOnly RealmNames As String() = DataOperator.GetSkillGradeList()
         Private ReadOnly StageNames As String() = {"初期", "中期", "后期"}
         Private ReadOnly LevelNames As String() = (From realm In RealmNames From stage In StageNames Select realm & stage).ToArray()
 
