@@ -23,6 +23,7 @@ Public Class MainForm
         Dim page As New TabPage("宗门")
         page.Controls.Add(school)
         tcEditors.TabPages.Add(page)
+        tcEditors.SelectedTab = page
         school.SetInfomation(_Info, _Info.GlobalSchoolInfoList.Keys.First())
         tcEditors.SelectedIndex = 0
     End Sub
@@ -36,6 +37,7 @@ Public Class MainForm
             Dim unit As New UnitProperties(uuid, _Info.GlobalUnitList(uuid), _Info, uuid = _Info._Player_Identity) With {.Dock = DockStyle.Fill}
             AddHandler unit.OnUnitEditCallFromRelationShip, AddressOf OpenUnit
             AddHandler unit.OnNameChanges, AddressOf RenameUnit
+            AddHandler unit.OnTargetUnitEdited, AddressOf ReloadUnit
             page = New TabPage(unit.TabName) With {.Name = uuid}
             page.Controls.Add(unit)
             tcEditors.TabPages.Add(page)
@@ -43,6 +45,14 @@ Public Class MainForm
             unit.InitUnitData(_Info.JObjects)
         End If
         tcEditors.SelectedTab = page
+    End Sub
+
+    ''' <summary>
+    ''' Another editor wrote this unit's side of a relation into the save objects: its open tab
+    ''' reloads them, so that closing does not write the old record back.
+    ''' </summary>
+    Private Sub ReloadUnit(uuid As String)
+        tcEditors.TabPages(uuid)?.Controls.OfType(Of UnitProperties).Single().ReNewAll()
     End Sub
 
     Private Sub RenameUnit(uuid As String, name As String)
