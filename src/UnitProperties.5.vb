@@ -142,6 +142,7 @@ Partial Public Class UnitProperties
             btnRemoveFromStorage.Enabled = False
             btnAllExSkill.Visible = False
             btnOneKeyClearStorage.Enabled = False
+            btnDumpStorage.Enabled = False
             gbExtendedAddLucks.Enabled = False
         End If
         cbTeleport.Checked = False

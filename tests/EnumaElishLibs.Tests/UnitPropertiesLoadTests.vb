@@ -59,7 +59,7 @@ Public Class UnitPropertiesLoadTests
             Assert.Equal({"灵石,300", "剑谱残页,1"}, ItemTexts(up.lvInventoryItems))
             Assert.Empty(up.lvStorageItems.Items)
             Assert.Equal("散修", up.tbSchool.Text)
-            Assert.False(up.tbPlayerView.Enabled OrElse up.gbStorage.Enabled OrElse up.pAnimaWeapon.Enabled OrElse up.cbSH.Enabled OrElse up.gbMarkUnit.Enabled)
+            Assert.False(up.tbPlayerView.Enabled OrElse up.gbStorage.Enabled OrElse up.btnDumpStorage.Enabled OrElse up.pAnimaWeapon.Enabled OrElse up.cbSH.Enabled OrElse up.gbMarkUnit.Enabled)
             Assert.Equal("与主角亲密度", up.tvRelationship.Nodes(11).Text)
             Assert.Equal("300", up.tvRelationship.Nodes(11).Nodes(0).Text)
         End Using
