@@ -86,6 +86,7 @@ Partial Public Class UnitProperties
                         LoadStorageItems(True)
                     Else
                         LoadInventoryItems(True)
+                        UpdateInvSizeNotice()
                     End If
                 End If
 

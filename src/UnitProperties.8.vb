@@ -569,6 +569,7 @@ End Sub
                 II.w = dh
                 _InventoryIteminfoClasses.Add(II)
                 LoadInventoryItems(False)
+                UpdateInvSizeNotice()
                 _Changed = True
             End If
         End If

@@ -153,10 +153,12 @@ Public Class UnitPropertiesEditTests
             Dim refused = Answering(Sub() AddItem(up, 0, 1, "5", up.btnAddToInventory), Press("OK"))
             Assert.Contains("已存在", refused.Single())
             AddItem(up, 2, 3, "9", up.btnAddToInventory)
+            Assert.Equal("背包(6/50): 双击数量即可修改", up.gbInventory.Text)
             AddItem(up, 3, 1, "5", up.btnAddToStorage)
             EditAmount(up, up.lvInventoryItems, 1, "7")
             EditAmount(up, up.lvStorageItems, 0, "60")
             Answering(Sub() up.btnAddDH.PerformClick(), Weapon(4))
+            Assert.Equal("背包(7/50): 双击数量即可修改", up.gbInventory.Text)
             Answering(Sub() DoubleClickCell(up.lvInventoryItems, 3, 0), Weapon(-5))
             up.lvInventoryItems.Items(0).Selected = True
             up.btnRemoveFromInventory.PerformClick()
