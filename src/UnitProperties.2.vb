@@ -162,9 +162,9 @@ Partial Public Class UnitProperties
 				'change like skill modify, if while initial ignore handle so that no warning
 			End If
 
-			' For amount and status-month boxes, a rejected key also commits the current
-			' value.
-			If sender.Name.Contains("Amount") OrElse sender.Name.Contains("StatusMonth") Then _
+			' For the amount and status-month editors of the lists, a rejected key also commits
+			' the current value.
+			If _Lv_Editor_Sender_Names.Contains(sender.Name) Then _
 				tbEdit_ModifyEnd(sender, New EventArgs)
 			e.Handled = True
 		End If

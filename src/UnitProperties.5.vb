@@ -170,12 +170,12 @@ Partial Public Class UnitProperties
         For Each ctrl As TextBox In GetAll(Me, GetType(TextBox))
             If ctrl.Name.Contains("Relation") Then Continue For
             AddHandler ctrl.TextChanged, AddressOf SetChanged
-            ' The digit filter applies to names containing "_" and to the two names listed below.
-            ' Any other text box accepts free text.
+            ' The digit filter applies to names containing "_", to the two names listed below and
+            ' to the list editors. Any other text box accepts free text.
             If ctrl.Name.Contains("_") Then
                 AddHandler ctrl.KeyPress, AddressOf RestrictDigital
             End If
-            If {"tbPlayerView", "tbAddItemAmount"}.Contains(ctrl.Name) Then
+            If {"tbPlayerView", "tbAddItemAmount"}.Concat(_Lv_Editor_Sender_Names).Contains(ctrl.Name) Then
                 AddHandler ctrl.KeyPress, AddressOf RestrictDigital
             End If
         Next

@@ -91,6 +91,15 @@ Public Module TestHelpers
     End Sub
 
     ''' <summary>
+    ''' Types a key into ctl as a user does (its OnKeyPress); returns whether the control dropped it.
+    ''' </summary>
+    Public Function TypeKey(ctl As Control, key As Char) As Boolean
+        Dim e As New KeyPressEventArgs(key)
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
+        Return e.Handled
+    End Function
+
+    ''' <summary>
     ''' Right-clicks ctl as a user does (its OnMouseUp) and returns the ContextMenuStrip then shown,
     ''' found in Mono's list of tool strips.
     ''' </summary>

@@ -66,8 +66,8 @@ Public Class UnitPropertiesEditTests
             DoubleClickCell(up.lvAddLucks, 5, 2)
             Assert.True(up.tbEditStatusMonth.Visible)
             up.tbEditStatusMonth.Text = "24"
-            up.lvAddLucks.Focus()
-            Application.DoEvents()
+            Assert.True(TypeKey(up.tbEditStatusMonth, "x"c))
+            Assert.False(up.tbEditStatusMonth.Visible)
             up.lvAddLucks.Items(1).Selected = True
             Dim asked = Answering(Sub() up.btnRemoveSelAddLucks.PerformClick(), Press("Yes"))
             Assert.Contains("重伤", asked.Single())
@@ -157,6 +157,9 @@ Public Class UnitPropertiesEditTests
             AddItem(up, 3, 1, "5", up.btnAddToStorage)
             EditAmount(up, up.lvInventoryItems, 1, "7")
             EditAmount(up, up.lvStorageItems, 0, "60")
+            Assert.True(TypeKey(up.tbAddItemAmount, "x"c))
+            Assert.True(up.tbAddItemAmount.Visible)
+            Assert.Equal("60", up.lvStorageItems.Items(0).SubItems(1).Text)
             Answering(Sub() up.btnAddDH.PerformClick(), Weapon(4))
             Assert.Equal("背包(7/50): 双击数量即可修改", up.gbInventory.Text)
             Answering(Sub() DoubleClickCell(up.lvInventoryItems, 3, 0), Weapon(-5))
