@@ -354,7 +354,7 @@ Partial Public Class UnitProperties
 					Console.WriteLine("Get Into")
 					'强制种族
 					Dim allname As New List(Of String)
-					PlayerInfo.ExistAddLucks.Clear()
+					PlayerInfo.NPCAddLucks.Clear()
 					ParseNPCAddLucks(JInfo, allname, Nothing, galSI)
 
 					If gdii > gdi Then
@@ -362,14 +362,14 @@ Partial Public Class UnitProperties
 						galSI += 2 '跳过第二组强制设置；
 						For i = 1 To gdii - gdi
 							allname.Add("700001 - 妖术入门")
-							PlayerInfo.ExistAddLucks.Add(galSI + i, 700001)
+							PlayerInfo.NPCAddLucks.Add(700001)
 						Next
 					Else
 						galSI -= 1
 						'需要减少等级
 						For i = galSI To galSI - (gdi - gdii) + 1 Step -1
 							allname.RemoveAt(i)
-							PlayerInfo.ExistAddLucks.Remove(PlayerInfo.ExistAddLucks.Keys.ToList()(i))
+							PlayerInfo.NPCAddLucks.RemoveAt(i)
 						Next
 					End If
 

@@ -203,6 +203,19 @@ Public Class UnitPropertiesEditTests
     End Sub
 
     <Fact>
+    Public Sub TalentedNPCGradeSetsItsAddLuckSlots()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Open(info, Talent, up)
+            up.cbLevels.SelectedIndex = 19
+            Assert.Equal({"700002 - 剑道初悟", "700003 - 炼体有成", "700004 - 御火", "700005 - 御水", "700001 - 妖术入门", "700001 - 妖术入门"}, Slots(up))
+            up.cbLevels.SelectedIndex = 8
+            Assert.Equal({"700002 - 剑道初悟", "700003 - 炼体有成"}, Slots(up))
+            Apply(up)
+        End Using
+        Assert.Equal("{""2"":{""luck"":700002},""3"":{""luck"":700003}}", Unit(info, Talent)("qr").ToString(Newtonsoft.Json.Formatting.None))
+    End Sub
+
+    <Fact>
     Public Sub PlainNPCMadeTalentedAndBack()
         Dim info = SampleInfo(), up As UnitProperties = Nothing
         Dim u = Unit(info, Plain)
