@@ -289,6 +289,7 @@ Partial Public Class UnitProperties
     Private Sub UnitType_CheckedChanged(sender As RadioButton, e As EventArgs) Handles rbUnitType_1.CheckedChanged, rbUnitType_2.CheckedChanged
         '屏幕BUG兼容，实测用SHIPSETTING也没这个BUG
         If _IsOnInit = True Then Return
+        _Changed = True
 
         ' The radio button name must end in the type number, 1 or 2, which is converted to Integer
         ' here.

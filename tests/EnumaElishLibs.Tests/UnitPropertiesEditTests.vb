@@ -216,6 +216,16 @@ Public Class UnitPropertiesEditTests
     End Sub
 
     <Fact>
+    Public Sub TalentTypeAloneIsAnEdit()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Open(info, Talent, up)
+            up.rbUnitType_1.Checked = True
+            Apply(up)
+        End Using
+        Assert.Equal(1, CInt(Unit(info, Talent)("qe")("u")))
+    End Sub
+
+    <Fact>
     Public Sub PlainNPCMadeTalentedAndBack()
         Dim info = SampleInfo(), up As UnitProperties = Nothing
         Dim u = Unit(info, Plain)
