@@ -359,7 +359,6 @@ Partial Public Class UnitProperties
 
 					If gdii > gdi Then
 						'要增加等级
-						galSI += 2 '跳过第二组强制设置；
 						For i = 1 To gdii - gdi
 							allname.Add("700001 - 妖术入门")
 							PlayerInfo.NPCAddLucks.Add(700001)
