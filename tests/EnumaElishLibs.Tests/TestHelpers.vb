@@ -86,8 +86,7 @@ Public Module TestHelpers
     ''' Double-clicks ctl at a point as a user does (its OnMouseDoubleClick).
     ''' </summary>
     Public Sub DoubleClick(ctl As Control, x As Integer, y As Integer)
-        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 2, x, y, 0)})
+        UserInput(ctl, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, x, y, 0))
     End Sub
 
     ''' <summary>
@@ -95,7 +94,7 @@ Public Module TestHelpers
     ''' </summary>
     Public Function TypeKey(ctl As Control, key As Char) As Boolean
         Dim e As New KeyPressEventArgs(key)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
+        UserInput(ctl, "OnKeyPress", e)
         Return e.Handled
     End Function
 
@@ -104,8 +103,7 @@ Public Module TestHelpers
     ''' found in Mono's list of tool strips.
     ''' </summary>
     Public Function RightClickMenu(ctl As Control) As ContextMenuStrip
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        GetType(Control).GetMethod("OnMouseUp", flags).Invoke(ctl, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        UserInput(ctl, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
         Dim strips = CType(GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), List(Of WeakReference))
         Return strips.Select(Function(w) TryCast(w.Target, ContextMenuStrip)).Last(Function(c) c IsNot Nothing AndAlso c.Visible)
     End Function
@@ -122,6 +120,13 @@ Public Module TestHelpers
         Next
         menu.Close()
         item.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Hands ctl a user's input through its protected handler (OnKeyPress, OnMouseUp ...).
+    ''' </summary>
+    Private Sub UserInput(ctl As Control, handler As String, e As EventArgs)
+        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
     End Sub
 
     Public Function AllControls(root As Control) As IEnumerable(Of Control)
