@@ -445,9 +445,10 @@ Public Class SkillInfo
 
     Public Function GetEditSkillInfo() As SkillDetail
         SkillDetailInfo.SkillData.SoleID = SkillUUID
-        ' After this, SkillDetailInfo holds the ModifiedSkillData list itself, not a copy. The
-        ' returned record is a deep copy, and the special entries are added only to it.
-        SkillDetailInfo.SkillData.Values = ModifiedSkillData
+        ' SkillDetailInfo takes a copy of ModifiedSkillData, which EnsureModify clears and rebuilds
+        ' from its first three values on the next edit. The returned record is a deep copy, and
+        ' the special entries are added only to it.
+        SkillDetailInfo.SkillData.Values = New List(Of Integer)(ModifiedSkillData)
         GetEditSkillInfo = CType(JObject.FromObject(SkillDetailInfo), JToken).DeepClone.ToObject(Of SkillDetail)
         FixNumrequiredSkill(GetEditSkillInfo)
     End Function

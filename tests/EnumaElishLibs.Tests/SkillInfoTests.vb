@@ -77,6 +77,8 @@ Public Class SkillInfoTests
             accept.PerformClick()
             Assert.Equal({True}, raised)
             Assert.Equal({2, 7, 1, 1, 1002, 5, 12, -1, 300}, si.GetEditSkillInfo().SkillData.Values)
+            Find(Of ComboBox)(si, "cbSkillLevel").SelectedIndex = 2
+            Assert.Equal({2, 7, 1, 1, 1002, 3, 12, -1, 300}, si.GetEditSkillInfo().SkillData.Values)
         End Using
     End Sub
 
