@@ -146,8 +146,13 @@ Module modMain
             drawFormat.LineAlignment = StringAlignment.Center
 
             '画backColor色外边框,这样picGlke背景色不覆盖Item背景
-            e.Graphics.DrawRectangle(New Pen(New SolidBrush(IIf(isSeleced, Color.White, Color.FromArgb(-3348993))), 1), rectItemBorder)
-            e.Graphics.DrawString(itemText, drawFont, IIf(isSeleced, New SolidBrush(Color.White), New SolidBrush(Color.DarkViolet)), rectItemText, drawFormat)
+            Using borderPen As New Pen(If(isSeleced, Color.White, Color.FromArgb(-3348993)), 1), textBrush As New SolidBrush(If(isSeleced, Color.White, Color.DarkViolet))
+                e.Graphics.DrawRectangle(borderPen, rectItemBorder)
+                e.Graphics.DrawString(itemText, drawFont, textBrush, rectItemText, drawFormat)
+            End Using
+            itemBrush.Dispose()
+            drawFont.Dispose()
+            drawFormat.Dispose()
 
 
         End If
@@ -179,9 +184,9 @@ Module modMain
             Dim itemsText As String = CType(sender, ListBox).Items(e.Index).ToString
 
             Dim itemText As String
-            If itemsText.Contains(" ") Then
-                ' Shows only the third space-separated field. Text with a space but fewer than
-                ' three fields throws IndexOutOfRangeException.
+            If itemsText.Split(" "c).Length > 2 Then
+                ' Shows only the third space-separated field, the name of "id - name"; text with
+                ' fewer than three fields is shown whole.
                 itemText = itemsText.Split(" "c)(2)
             Else
                 itemText = itemsText
@@ -193,8 +198,13 @@ Module modMain
             drawFormat.LineAlignment = StringAlignment.Center
 
             '画backColor色外边框,这样picGlke背景色不覆盖Item背景
-            e.Graphics.DrawRectangle(New Pen(New SolidBrush(IIf(isSeleced, Color.White, Color.FromArgb(-3348993))), 1), rectItemBorder)
-            e.Graphics.DrawString(itemText, drawFont, IIf(isSeleced, New SolidBrush(Color.White), New SolidBrush(Color.DarkViolet)), rectItemText, drawFormat)
+            Using borderPen As New Pen(If(isSeleced, Color.White, Color.FromArgb(-3348993)), 1), textBrush As New SolidBrush(If(isSeleced, Color.White, Color.DarkViolet))
+                e.Graphics.DrawRectangle(borderPen, rectItemBorder)
+                e.Graphics.DrawString(itemText, drawFont, textBrush, rectItemText, drawFormat)
+            End Using
+            itemBrush.Dispose()
+            drawFont.Dispose()
+            drawFormat.Dispose()
 
 
         End If
@@ -226,7 +236,12 @@ Module modMain
         Dim drawFormat As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
 
         g.Clear(Color.White)
-        g.DrawString(defaultText, drawFont, New SolidBrush(Color.Red), CType(bounds, RectangleF), drawFormat)
+        Using textBrush As New SolidBrush(Color.Red)
+            g.DrawString(defaultText, drawFont, textBrush, CType(bounds, RectangleF), drawFormat)
+        End Using
+        drawFont.Dispose()
+        drawFormat.Dispose()
+        g.Dispose()
 
     End Sub
 
