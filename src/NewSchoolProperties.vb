@@ -133,6 +133,7 @@ Public Class NewSchoolProperties
             OutSchoolUnit = olvSchoolUnitList.SelectedObjects(0)
         End If
         _OrginalSchoolInfo.RemoveUnit(OutSchoolUnit.UUID)
+        _Unit_Changed(OutSchoolUnit.UUID) = 0
         ShowUnits()
     End Sub
 
@@ -361,6 +362,14 @@ Public Class NewSchoolProperties
     End Function
 
     Private Sub btnApplyModify_Click(sender As Object, e As EventArgs) Handles btnApplyModify.Click
+        ' Nothing is written while a stat box holds no whole number.
+        For Each tb As TextBox In {tbLoyal, tbReputation, tbProsperous, tbManor, tbMine, tbMedicina}
+            If Not Integer.TryParse(tb.Text.Trim, Nothing) Then
+                MsgBox("请输入整数。", MsgBoxStyle.Exclamation, "创世")
+                tb.Focus()
+                Return
+            End If
+        Next
 
         With _OrginalSchoolInfo
             ' Skipped for main sects, whose area-name box is disabled.
@@ -372,8 +381,9 @@ Public Class NewSchoolProperties
             .Manors = CInt(tbManor.Text.Trim)
             .Mines = CInt(tbMine.Text.Trim)
             .Medicinas = CInt(tbMedicina.Text.Trim)
-            ' Maps the combo position back to a key using the same key order ShowDetails used.
-            .FateID = _GBInfo.GlobalSchoolFateList.Keys.ToList(cbFate.SelectedIndex)
+            ' Maps the combo position back to a key using the same key order ShowDetails used. With
+            ' no selection (a fate missing from the list) the stored fate stays.
+            If cbFate.SelectedIndex >= 0 Then .FateID = _GBInfo.GlobalSchoolFateList.Keys.ToList(cbFate.SelectedIndex)
 
             Dim level As String
             Dim sloganIndex As Integer
@@ -381,6 +391,8 @@ Public Class NewSchoolProperties
                 ' Same filter and name parsing as ShowSlogan, so each combo writes back to the
                 ' slogan key it was loaded from.
                 If Not item.Name.Contains("Item") AndAlso Not item.Name.Contains("_") Then Continue For '无关紧要的控件列表
+                ' A combo with no selection (a key missing from its list) keeps the stored key.
+                If item.SelectedIndex < 0 Then Continue For
                 level = item.Name.Replace("Item", String.Empty).Replace("Type", String.Empty)
                 If level.StartsWith("1") Then
                     sloganIndex = _GBInfo.GlobalSchoolFeatureList.Keys.ToList(item.SelectedIndex)
@@ -440,10 +452,11 @@ Public Class NewSchoolProperties
 
     Private Sub olvSchoolUnitList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles olvSchoolUnitList.SelectedIndexChanged
         If olvSchoolUnitList.SelectedObjects.Count > 0 Then
-            _LastIndex = olvSchoolUnitList.SelectedObjects.IndexOf(olvSchoolUnitList.SelectedObject)
+            _LastIndex = olvSchoolUnitList.SelectedIndices(0)
             btnTestDeleteElder.Enabled = True
         Else
             _LastIndex = olvSchoolUnitList.SelectedIndex
+            btnTestDeleteElder.Enabled = False
         End If
     End Sub
 

@@ -101,7 +101,7 @@ Public Class NewSchoolPropertiesTests
     End Sub
 
     <Fact>
-    Public Sub AppliedEditsReachTheCopyOnlyAfterAnEditAndStandOrAreaNameByKindOfSect()
+    Public Sub AppliedEditsReachTheCopyOnlyAfterAValidEditAndStandOrAreaNameByKindOfSect()
         Dim g = Save()
         Dim sent As New List(Of Object())
         Dim nsp = Loaded(g, sent)
@@ -111,6 +111,9 @@ Public Class NewSchoolPropertiesTests
             Assert.Empty(sent)
             nsp.tbSchoolFixedName_Modified.Text = "新青云"
             nsp.tbSchoolFixedAreaName_Modified.Text = "南舵"
+            nsp.tbMine.Text = ""
+            Assert.Contains("整数", Answering(Sub() nsp.btnApplyModify.PerformClick(), Press("OK")).Single())
+            Assert.Empty(sent)
             nsp.tbMine.Text = "9"
             nsp.cbFate.SelectedIndex = 2
             nsp.Item1_Type1.SelectedIndex = 2
@@ -124,6 +127,8 @@ Public Class NewSchoolPropertiesTests
                  copy.Slogans("Item2Type2"), sent(0)(3)}.Select(Function(o) CStr(o)))
             Assert.Equal(g.JObjects(7)("allBuild")("s01")("AllBuildSub"), JObject.FromObject(copy)("AllBuildSub"))
 
+            g.GlobalSchoolFateList.Remove(3)
+            g.GlobalSchoolFeatureList.Remove(103)
             g.GlobalSchoolInfoList("s01").IsMain = True
             nsp.SetInfomation(g, "s01")
             Assert.True(nsp.cbStand.Enabled)
@@ -131,7 +136,7 @@ Public Class NewSchoolPropertiesTests
             nsp.tbSchoolFixedAreaName_Modified.Text = "东舵"
             nsp.cbStand.SelectedIndex = 0
             nsp.btnApplyModify.PerformClick()
-            Assert.Equal({"南舵", "1"}, {sent(1)(1).GetSchoolFixedAreaNameAlter, CStr(sent(1)(1).Stand)})
+            Assert.Equal({"南舵", "1", "3", "103"}, {sent(1)(1).GetSchoolFixedAreaNameAlter, CStr(sent(1)(1).Stand), CStr(sent(1)(1).FateID), CStr(sent(1)(1).Slogans("Item1Type1"))})
         End Using
     End Sub
 
