@@ -252,7 +252,7 @@ Partial Public Class UnitProperties
             Dim invCount As Integer = CType(temp, JToken).Children.Count + 1
             For inv As Integer = 2 To invCount
                 Dim itm As JToken = CType(temp, JToken)(String.Format("{0}", inv))
-                lucks.Add(String.Format("{0} - {1}", CInt(itm("luck")), IIf(_GBInfo.IDAddLuckList.ContainsKey(itm("luck")), _GBInfo.IDAddLuckList(itm("luck")), CInt(itm("luck")))))
+                lucks.Add(String.Format("{0} - {1}", CInt(itm("luck")), If(_GBInfo.IDAddLuckList.ContainsKey(itm("luck")), _GBInfo.IDAddLuckList(itm("luck")), CStr(itm("luck")))))
                 PlayerInfo.NPCAddLucks.Add(itm("luck"))
                 If luckIds IsNot Nothing Then
                     luckIds.Add(itm("luck"))

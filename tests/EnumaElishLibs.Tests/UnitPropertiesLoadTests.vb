@@ -66,6 +66,15 @@ Public Class UnitPropertiesLoadTests
     End Sub
 
     <Fact>
+    Public Sub NPCAddLuckMissingFromTheTableShowsItsId()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Unit(info, Talent)("qr")("5")("luck") = 799999
+        Using f = Open(info, Talent, up)
+            Assert.Equal("799999 - 799999", up.cbAddLuck_3.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PlainNPCHasNoTalentPartsEnabled()
         Dim info = SampleInfo(), up As UnitProperties = Nothing
         Using f = Open(info, Plain, up)
