@@ -556,6 +556,14 @@ Partial Public Class UnitProperties
                     ' nothing back. Keep this order.
                     _Editing_Relationship_Node = e.Node
                 End If
+            Case 13 '仇人
+                ' Like the bond book, a uuid-keyed object, shown with neither value editing nor
+                ' replacing.
+                If e.Node.Level = 1 Then
+                    tbRelationUUID.Text = CType(_RelationShip.Infos(13), Newtonsoft.Json.Linq.JObject).Properties()(e.Node.Index).Name
+                    tbRelationName.Text = GetRelationData(e.Node)
+                    _Editing_Relationship_Node = e.Node
+                End If
             Case 7 '婚姻状态
                 If e.Node.Level = 1 Then
                     tbRelationUUID.Text = _RelationShip.Married
@@ -622,12 +630,14 @@ Partial Public Class UnitProperties
         If _Editing_Relationship_Node IsNot Nothing AndAlso _Editing_Relationship_Node.Level = 1 Then
             If _Editing_Relationship_Node.Parent.Index = 11 Then
                 ' The number format is fixed to "." and "-" whatever the current culture. For
-                ' example, "-1.5" parses to -1.5.
-                Dim d As Double = Double.Parse(tbRelationValue.Text, New NumberFormatInfo() With {.NegativeSign = "-", .NumberDecimalSeparator = "."})
+                ' example, "-1.5" parses to -1.5; text that is no number is not written.
+                Dim d As Double
+                If Not Double.TryParse(tbRelationValue.Text, NumberStyles.Float Or NumberStyles.AllowThousands, New NumberFormatInfo() With {.NegativeSign = "-", .NumberDecimalSeparator = "."}, d) Then Exit Sub
                 _RelationShip.IntimToPlayerUnit = d
                 _Editing_Relationship_Node.Text = d
             ElseIf _Editing_Relationship_Node.Parent.Index = 12 Then
-                Dim d As Double = Double.Parse(tbRelationValue.Text, New NumberFormatInfo() With {.NegativeSign = "-", .NumberDecimalSeparator = "."})
+                Dim d As Double
+                If Not Double.TryParse(tbRelationValue.Text, NumberStyles.Float Or NumberStyles.AllowThousands, New NumberFormatInfo() With {.NegativeSign = "-", .NumberDecimalSeparator = "."}, d) Then Exit Sub
                 CType(_RelationShip.OtherRelationships("d"), Newtonsoft.Json.Linq.JObject).Properties()(_Editing_Relationship_Node.Index).Value = d
                 _Editing_Relationship_Node.Text = $"{GetRelationData(_Editing_Relationship_Node)}:{d}"
             End If

@@ -44,13 +44,25 @@ Partial Public Class UnitProperties
         BtnTemp = New Button With {.Text = "取消", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point((formUnitPick.ClientRectangle.Width / 2) + 1, btnSubmit.Location.Y)}
         btnCancel = BtnTemp
 
+        ' OK closes only when a row is selected, as a filter with no match leaves none.
         AddHandler btnSubmit.Click, Sub(senderr, ee)
-                                        formUnitPick.DialogResult = System.Windows.Forms.DialogResult.OK
+                                        If listUnitPick.SelectedIndex >= 0 Then formUnitPick.DialogResult = System.Windows.Forms.DialogResult.OK
                                     End Sub
 
-        ' The handler is empty, so typing in the box only affects the branch taken after OK.
+        ' Typing lists only the units whose name contains the text, with their UUIDs in DictUnit in
+        ' list order; with the text cleared the whole list, "无" included, comes back.
         AddHandler cboreleload.TextChanged,
             Sub(ss, ee)
+                DictUnit.Clear()
+                listUnitPick.Items.Clear()
+                If ifParent AndAlso String.IsNullOrEmpty(cboreleload.Text) Then listUnitPick.Items.Add("无")
+                For Each unit As KeyValuePair(Of String, String) In _GBInfo.GlobalUnitList
+                    If unit.Value.Contains(cboreleload.Text) Then
+                        DictUnit.Add(unit.Key, unit.Value)
+                        listUnitPick.Items.Add(unit.Value)
+                    End If
+                Next
+                If listUnitPick.Items.Count > 0 Then listUnitPick.SelectedIndex = 0
             End Sub
 
         formUnitPick.Controls.Add(listUnitPick)
@@ -106,15 +118,16 @@ Partial Public Class UnitProperties
 
         ' The clash check runs only when the picked unit is the player and the category is not
         ' spouse. Category 12 is skipped here because it has its own duplicate check below.
-        If selection <> 7 And _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID) = _RelationShip.GetPlayerUUID Then
+        ' -1 ("无", birth parents only) clears the slot and names no unit.
+        If selection <> 7 AndAlso selectUnitUUID >= 0 AndAlso _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID) = _RelationShip.GetPlayerUUID Then
             If selection < 12 AndAlso CheckExistRelationship(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) Then
                 MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))}】已存在于其他关系中，修改终止", vbOKOnly, "创世")
                 Return
             End If
         End If
 
-        tbRelationName.Text = _GBInfo.GlobalUnitList.Values.ToArray()(selectUnitUUID)
-        tbRelationUUID.Text = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+        tbRelationName.Text = If(selectUnitUUID >= 0, _GBInfo.GlobalUnitList.Values.ToArray()(selectUnitUUID), String.Empty)
+        tbRelationUUID.Text = If(selectUnitUUID >= 0, _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), String.Empty)
 
         Select Case selection
             Case 0, 4
@@ -205,7 +218,7 @@ Partial Public Class UnitProperties
         tvRelationship.SelectedNode = tvRelationship.Nodes.Item(selection).Nodes.Item(ParentIndex)
         tvRelationship.Focus()
 
-        RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+        If selectUnitUUID >= 0 Then RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
     End Sub
 
     Private Sub RemoveUnit(sender As Object, e As EventArgs) Handles tsmiRemoveRelation.Click
@@ -307,8 +320,9 @@ Partial Public Class UnitProperties
         Dim selection As Integer = _Effect_Relationship_RootNode.Index
         ' Parent mode, with its "无" row, is used for both birth and adoptive parents here. In
         ' ModifyUnit it is used only for birth parents.
+        ' Cancel (-2) and "无" (-1) add no one.
         Dim selectUnitUUID As Integer = CInt(AddOrReplaceUnit(IIf(selection = 0 Or selection = 4, True, False)))
-        If selectUnitUUID = -2 Then Return
+        If selectUnitUUID < 0 Then Return
 
         If selection <> 7 And _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID) = _RelationShip.GetPlayerUUID Then
             If selection < 12 And CheckExistRelationship(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) = True Then

@@ -154,12 +154,12 @@ Partial Public Class UnitProperties
                 End If
             End If
             ReplaceRelation(NewOne, R)
-        End If
-        AddDestUnitNowRelation(NewOne)
-        If NewOne <> _RelationShip.GetPlayerUUID() Then
-            ChangeNowRelation(OldOne, NewOne)
-        Else
-            _RelationShip.IntimToPlayerUnit = 100
+            AddDestUnitNowRelation(NewOne)
+            If NewOne <> _RelationShip.GetPlayerUUID() Then
+                ChangeNowRelation(OldOne, NewOne)
+            Else
+                _RelationShip.IntimToPlayerUnit = 100
+            End If
         End If
     End Sub
 
@@ -475,17 +475,17 @@ Partial Public Class UnitProperties
 Private Sub tvRelationship_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles tvRelationship.MouseDoubleClick
     If _Editing_Relationship_Node IsNot Nothing Then
         ' Only level-1 nodes, the entries under a category node, open another unit. The category's
-        ' index picks the source. Index 12 is the relation-book object, whose nth property must
-        ' line up with the nth tree node. Index 7 reads Married, index 11 opens nothing, and every
-        ' other index reads Infos at that slot.
+        ' index picks the source. Indexes 12 and 13 are the relation-book and enemy objects, whose
+        ' nth property must line up with the nth tree node. Index 7 reads Married, index 11 opens
+        ' nothing, and every other index reads Infos at that slot.
         If _Editing_Relationship_Node.Level = 1 Then
             If _Editing_Relationship_Node.Text = "" Or _Editing_Relationship_Node.Text Is Nothing Then
                 Return
             End If
             Dim targetUUID As String
             Select Case _Editing_Relationship_Node.Parent.Index
-                Case 12 '关系簿
-                    targetUUID = CType(_RelationShip.OtherRelationships.Item("d"), JObject).Properties()(_Editing_Relationship_Node.Index).Name
+                Case 12, 13 '关系簿, 仇人
+                    targetUUID = CType(_RelationShip.Infos(_Editing_Relationship_Node.Parent.Index), JObject).Properties()(_Editing_Relationship_Node.Index).Name
                     RaiseEvent OnUnitEditCallFromRelationShip(targetUUID)
                 Case 7 '伴侣
                     targetUUID = _RelationShip.Married

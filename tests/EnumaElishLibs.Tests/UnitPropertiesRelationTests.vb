@@ -28,12 +28,22 @@ Public Class UnitPropertiesRelationTests
         Answering(Sub() up.tsmiAddRelation.PerformClick(), answers)
     End Sub
 
+    ''' <summary>
+    ''' Types part of a name into the picker's filter box and presses 确定.
+    ''' </summary>
+    Private Shared Function Typing(text As String) As Action(Of Form)
+        Return Sub(f)
+                   AllControls(f).OfType(Of ElriVelComboBox).Single().Text = text
+                   Press("确定")(f)
+               End Sub
+    End Function
+
     <Fact>
     Public Sub PlayerAddsALoverAndAStudent()
         Dim info = SampleInfo(), up As UnitProperties = Nothing
         Using f = Opened(info, Player, up)
             AddTo(up, 8, Pick("林清"))
-            AddTo(up, 10, Pick("许知意"))
+            AddTo(up, 10, Typing("知意"))
             Assert.Equal({Player}, Ids(X(info, "d00004")("Lover")))
             Assert.Null(X(info, "d00004")("OtherRelationships")("d")(Player))
             Assert.Equal({Player}, Ids(X(info, "f00006")("Master")))
@@ -70,12 +80,15 @@ Public Class UnitPropertiesRelationTests
     Public Sub ReplacedBondKeepsItsPlaceAndValue()
         Dim info = SampleInfo(), up As UnitProperties = Nothing
         Using f = Opened(info, Player, up)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(12).Nodes(0)
+            up.tbRelationValue.Text = "1a"
+            up.tbRelationValue.Text = "150"
             up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(12).Nodes(1)
             Answering(Sub() up.btnReplaceUnit.PerformClick(), Pick("周衍"))
-            Assert.Equal({"苏晚晴:120", "周衍:80"}, Names(up, 12))
+            Assert.Equal({"苏晚晴:150", "周衍:80"}, Names(up, 12))
             Apply(up)
         End Using
-        Assert.Equal("{""b00002"":120,""e00005"":80}", X(info, Player)("OtherRelationships")("d").ToString(Newtonsoft.Json.Formatting.None))
+        Assert.Equal("{""b00002"":150.0,""e00005"":80}", X(info, Player)("OtherRelationships")("d").ToString(Newtonsoft.Json.Formatting.None))
     End Sub
 
     <Fact>
@@ -114,6 +127,20 @@ Public Class UnitPropertiesRelationTests
     End Sub
 
     <Fact>
+    Public Sub NPCClearsABirthParentWithTheEmptyRow()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing
+        Using f = Opened(info, Talent, up)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(0).Nodes(0)
+            Answering(Sub() up.btnReplaceUnit.PerformClick(), Pick("无"))
+            Assert.Empty(X(info, "f00006")("Children"))
+            Assert.Empty(X(info, "f00006")("OtherRelationships")("d"))
+            Apply(up)
+        End Using
+        Assert.Equal({"", ""}, Ids(X(info, Talent)("Parent")))
+        Assert.Equal("{""a00001"":120}", X(info, Talent)("OtherRelationships")("d").ToString(Newtonsoft.Json.Formatting.None))
+    End Sub
+
+    <Fact>
     Public Sub RefusedOrCancelledAdditionsChangeNothing()
         Dim info = SampleInfo(), up As UnitProperties = Nothing, said As New List(Of String)
         Dim save = info.JObjects(GetDataOrgFilenameIndex("DataUnit")).DeepClone()
@@ -122,6 +149,7 @@ Public Class UnitPropertiesRelationTests
             AddTo(up, 7, Pick("苏晚晴"), Noting(said, Press("OK")))
             AddTo(up, 12, Pick("林清"), Noting(said, Press("OK")))
             AddTo(up, 10, Press("取消"))
+            AddTo(up, 4, Pick("无"))
             Assert.Equal({"角色【王青云】已存在于其他关系中，修改终止", "禁止重婚", "已存在相同角色"}, said)
             Assert.Empty(Apply(up))
         End Using
@@ -138,6 +166,20 @@ Public Class UnitPropertiesRelationTests
             Assert.Empty(Names(up, 13))
             Assert.False(up.btnReplaceUnit.Enabled OrElse up.tbRelationValue.Enabled)
             Assert.Equal("", up.tbRelationUUID.Text & up.tbRelationName.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnemyShowsItsUnitAndOpensItOnDoubleClick()
+        Dim info = SampleInfo(), up As UnitProperties = Nothing, asked As New List(Of String)
+        X(info, Player)("OtherRelationships")("e")("d00004") = 30
+        Using f = Opened(info, Player, up)
+            AddHandler up.OnUnitEditCallFromRelationShip, Sub(u) asked.Add(u)
+            up.tvRelationship.SelectedNode = up.tvRelationship.Nodes(13).Nodes(0)
+            Assert.Equal({"d00004", "林清"}, {up.tbRelationUUID.Text, up.tbRelationName.Text})
+            Assert.False(up.btnReplaceUnit.Enabled OrElse up.tbRelationValue.Enabled)
+            DoubleClick(up.tvRelationship, 5, 5)
+            Assert.Equal({"d00004"}, asked)
         End Using
     End Sub
 
