@@ -27,8 +27,8 @@ Partial Public Class UnitProperties
             Return
         End If
 
-        ' The empty check comes first, and OrElse skips CDbl when the box is blank.
-        If tbAddItemAmount.Text.Trim = String.Empty OrElse CDbl(tbAddItemAmount.Text) = 0 Then
+        ' The empty and number checks come first, and OrElse skips CDbl when either fails.
+        If tbAddItemAmount.Text.Trim = String.Empty OrElse Not IsNumeric(tbAddItemAmount.Text) OrElse CDbl(tbAddItemAmount.Text) = 0 Then
             MsgBox("输入想要添加的物品的数量。", vbExclamation, "创世")
             tbAddItemAmount.Focus()
         Else
@@ -131,13 +131,13 @@ Partial Public Class UnitProperties
                 ' matches one already in the list.
                 Do
                     IsDup = False
+                    SelectedItemUUID = DataOperator.GenerateUUID()
                     For Each si As ELCL.ItemInfo In _StorageIteminfoClasses
                         If si.q = SelectedItemUUID Then
                             IsDup = True
                             Exit For
                         End If
                     Next
-                    SelectedItemUUID = DataOperator.GenerateUUID()
                 Loop While IsDup
                 _StorageIteminfoClasses.Add(New ELCL.ItemInfo() With
                                             {.q = SelectedItemUUID,
@@ -148,13 +148,13 @@ Partial Public Class UnitProperties
                 Dim IsDup As Boolean
                 Do
                     IsDup = False
+                    SelectedItemUUID = DataOperator.GenerateUUID()
                     For Each si As ELCL.ItemInfo In _InventoryIteminfoClasses
                         If si.q = SelectedItemUUID Then
                             IsDup = True
                             Exit For
                         End If
                     Next
-                    SelectedItemUUID = DataOperator.GenerateUUID()
                 Loop While IsDup
                 _InventoryIteminfoClasses.Add(New ELCL.ItemInfo() With
                                             {.q = SelectedItemUUID,
@@ -370,12 +370,14 @@ Partial Public Class UnitProperties
     End Sub
 
     Private Sub ModifyEnd(sender As TextBox, Optional lv As Integer = 0)
-        Dim val As Integer = CInt(sender.Text)
+        ' An editor left empty or without a whole number keeps the old amount.
+        Dim val As Integer
+        Dim isNumber As Boolean = Integer.TryParse(sender.Text, val)
 
-        _Lv_HitInfo.SubItem.Text = val
+        If isNumber Then _Lv_HitInfo.SubItem.Text = val
 
         sender.Hide()
-        Call ModiAmount(lv, _Lv_ModiIndex, val)
+        If isNumber Then Call ModiAmount(lv, _Lv_ModiIndex, val)
         RemoveHandler sender.Leave, AddressOf tbEdit_ModifyEnd
     End Sub
 

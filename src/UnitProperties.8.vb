@@ -557,13 +557,13 @@ End Sub
                 Dim ifuuidEqual As Boolean
                 Do
                     ifuuidEqual = False
+                    UUID = GenerateUUID()
                     For Each x As ItemInfo In _InventoryIteminfoClasses
                         If x.q = UUID Then
                             ifuuidEqual = True
                             Exit For
                         End If
                     Next
-                    UUID = GenerateUUID()
                 Loop Until Not ifuuidEqual
                 II.q = UUID
                 II.w = dh
