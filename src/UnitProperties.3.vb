@@ -269,8 +269,11 @@ Partial Public Class UnitProperties
                 ' When the full-experience option is set, experience is stored as 9999999.
                 res.Exp = 9999999
             End If
+            dw.Dispose()
             Return res
         Else
+            ' A form shown with ShowDialog is not disposed on close; its result stays readable.
+            dw.Dispose()
             Return dw.DialogResult
         End If
     End Function

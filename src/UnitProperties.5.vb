@@ -235,6 +235,7 @@ Partial Public Class UnitProperties
             End If
         Next
         senderComboBox.DropDownWidth = maxWidth
+        g.Dispose()
     End Sub
 
     Private Sub cbEnableExtendedAddLucks_CheckedChanged(sender As Object, e As EventArgs) Handles cbEnableExtendedAddLucks.CheckedChanged

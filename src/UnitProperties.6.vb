@@ -233,7 +233,7 @@ Partial Public Class UnitProperties
 
     ''' <summary>
     ''' Returns the dialog's values on OK and Nothing on cancel. The empty list assigned first is
-    ''' always replaced by one of the two returns.
+    ''' always replaced by one of the two results, set before the dialog is disposed.
     ''' </summary>
     Private Function CreateOrModiDH(Optional item As List(Of Integer) = Nothing, Optional isModi As Boolean = False) As List(Of Integer)
         CreateOrModiDH = New List(Of Integer)
@@ -280,10 +280,11 @@ Partial Public Class UnitProperties
         End If
 
         If frmGainDH.ShowDialog(Me) = DialogResult.OK Then
-            Return dh.GenerateCurrentProper()
+            CreateOrModiDH = dh.GenerateCurrentProper()
         Else
-            Return Nothing
+            CreateOrModiDH = Nothing
         End If
+        frmGainDH.Dispose()
     End Function
 
     Private Function CheckIfDH(useName As String, idx As Integer) As Boolean
