@@ -631,16 +631,14 @@ Partial Public Class UnitProperties
         ' Only children of root 11 (closeness) and root 12 (other relationships) are written back.
         ' Other nodes leave the text box disabled.
         If _Editing_Relationship_Node IsNot Nothing AndAlso _Editing_Relationship_Node.Level = 1 Then
+            ' The number format is fixed to "." and "-" whatever the current culture. For example,
+            ' "-1.5" parses to -1.5; text that is no number is not written.
+            Dim d As Double
+            If Not Double.TryParse(tbRelationValue.Text, NumberStyles.Float Or NumberStyles.AllowThousands, New NumberFormatInfo() With {.NegativeSign = "-", .NumberDecimalSeparator = "."}, d) Then Exit Sub
             If _Editing_Relationship_Node.Parent.Index = 11 Then
-                ' The number format is fixed to "." and "-" whatever the current culture. For
-                ' example, "-1.5" parses to -1.5; text that is no number is not written.
-                Dim d As Double
-                If Not Double.TryParse(tbRelationValue.Text, NumberStyles.Float Or NumberStyles.AllowThousands, New NumberFormatInfo() With {.NegativeSign = "-", .NumberDecimalSeparator = "."}, d) Then Exit Sub
                 _RelationShip.IntimToPlayerUnit = d
                 _Editing_Relationship_Node.Text = d
             ElseIf _Editing_Relationship_Node.Parent.Index = 12 Then
-                Dim d As Double
-                If Not Double.TryParse(tbRelationValue.Text, NumberStyles.Float Or NumberStyles.AllowThousands, New NumberFormatInfo() With {.NegativeSign = "-", .NumberDecimalSeparator = "."}, d) Then Exit Sub
                 CType(_RelationShip.OtherRelationships("d"), Newtonsoft.Json.Linq.JObject).Properties()(_Editing_Relationship_Node.Index).Value = d
                 _Editing_Relationship_Node.Text = $"{GetRelationData(_Editing_Relationship_Node)}:{d}"
             End If
