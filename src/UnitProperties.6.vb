@@ -125,7 +125,7 @@ Partial Public Class UnitProperties
     Private Sub AddItem(OptListInfo As Integer, ItemAryInfo As List(Of Integer), Optional ItemExtendedInfo As String = "")
         Select Case OptListInfo
             Case 0
-                Dim SelectedItemUUID As String = DataOperator.GenerateUUID()
+                Dim SelectedItemUUID As String
                 Dim IsDup As Boolean
                 ' Each entry carries its own UUID in q. The loop repeats while a generated UUID
                 ' matches one already in the list.
@@ -144,7 +144,7 @@ Partial Public Class UnitProperties
                                              .w = ItemAryInfo,
                                              .e = ItemExtendedInfo})
             Case 1
-                Dim SelectedItemUUID As String = DataOperator.GenerateUUID()
+                Dim SelectedItemUUID As String
                 Dim IsDup As Boolean
                 Do
                     IsDup = False

@@ -553,7 +553,7 @@ End Sub
             ' nothing.
             If dh.Count = 7 Then
                 Dim II As New ItemInfo
-                Dim UUID As String = GenerateUUID()
+                Dim UUID As String
                 Dim ifuuidEqual As Boolean
                 Do
                     ifuuidEqual = False
