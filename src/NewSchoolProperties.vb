@@ -103,7 +103,7 @@ Public Class NewSchoolProperties
     End Sub
     Private Sub btnDumperOrg_Click(sender As Object, e As EventArgs) Handles btnDumperOrg.Click
         'Json有损读取
-        Dim OrgJToken As Linq.JToken = DataOperator.getProperty(_GBInfo.JObjects(7), "allBuild", _OrginalSchoolInfo.Id)
+        Dim OrgJToken As Linq.JToken = DataOperator.getProperty(_GBInfo.JObjects(GameSaveOperator.GetDataOrgFilenameIndex("DataBuildTown")), "allBuild", _OrginalSchoolInfo.Id)
         DumpJToken(OrgJToken)
     End Sub
 
@@ -117,7 +117,7 @@ Public Class NewSchoolProperties
     Private Sub btnMergeTesting_Click(sender As Object, e As EventArgs) Handles btnMergeTesting.Click
 
         Dim myGInfo As Linq.JObject
-        myGInfo = DataOperator.getProperty(_GBInfo.JObjects(7), "allBuild", _OrginalSchoolInfo.Id)
+        myGInfo = DataOperator.getProperty(_GBInfo.JObjects(GameSaveOperator.GetDataOrgFilenameIndex("DataBuildTown")), "allBuild", _OrginalSchoolInfo.Id)
         Dim JOrg As Linq.JObject = myGInfo.DeepClone
         Dim JCus As Linq.JObject = Linq.JObject.FromObject(_OrginalSchoolInfo).DeepClone
         JOrg.Merge(JCus, New Linq.JsonMergeSettings With {.MergeArrayHandling = Linq.MergeArrayHandling.Replace, .MergeNullValueHandling = Linq.MergeNullValueHandling.Merge})
@@ -262,10 +262,10 @@ Public Class NewSchoolProperties
             For Each item2 In _OrginalSchoolInfo.GetBigElderList
                 index = _OrginalSchoolInfo.GetBigElderList().IndexOf(item2)
                 ' A slot with neither UnitID nor AgentUnitID still gets a row so the slot stays
-                ' visible. Its third argument is 10 plus the slot position; elder slots below use
-                ' 20 plus the position.
+                ' visible. Its post is 大长老一 plus the slot position; elder slots below use 招贤堂
+                ' plus the position.
                 If String.IsNullOrEmpty(item2.UnitData.UnitID) AndAlso String.IsNullOrEmpty(item2.UnitData.AgentUnitID) Then
-                    .Add(New VisualSchoolInfo(2, "无", 10 + index, -1, -1))
+                    .Add(New VisualSchoolInfo(Roles.大长老, "无", Departments.大长老一 + index, -1, -1))
                 Else
                     ' UnitID takes precedence; AgentUnitID is shown only when UnitID is empty.
                     .Add(New VisualSchoolInfo(_GBInfo, _OrginalSchoolInfo, IIf(String.IsNullOrEmpty(item2.UnitData.UnitID), item2.UnitData.AgentUnitID, item2.UnitData.UnitID)))
@@ -275,7 +275,7 @@ Public Class NewSchoolProperties
             For Each item2 In _OrginalSchoolInfo.GetElderList
                 index = _OrginalSchoolInfo.GetElderList().IndexOf(item2)
                 If String.IsNullOrEmpty(item2.UnitData.UnitID) AndAlso String.IsNullOrEmpty(item2.UnitData.AgentUnitID) Then
-                    .Add(New VisualSchoolInfo(3, "无", 20 + index, -1, -1))
+                    .Add(New VisualSchoolInfo(Roles.长老, "无", Departments.招贤堂 + index, -1, -1))
                 Else
                     .Add(New VisualSchoolInfo(_GBInfo, _OrginalSchoolInfo, IIf(String.IsNullOrEmpty(item2.UnitData.UnitID), item2.UnitData.AgentUnitID, item2.UnitData.UnitID)))
                 End If
@@ -480,9 +480,9 @@ Public Class NewSchoolProperties
         Dim tsmi1_1 As New ToolStripMenuItem With {.Text = "大长老"}
         Dim textlist As List(Of String) = ProcessBigElderMenuText()
         ' Big-elder slots are posts 10 and 11, the same numbers ProcessBigElderMenuText labels.
-        For index As Integer = 10 To 11
+        For index As Integer = Departments.大长老一 To Departments.大长老二
             Dim post As Integer = index
-            tsmi1_1.DropDownItems.Add(New ToolStripMenuItem(textlist(index - 10), Nothing, Sub(s, e) AddUnitToSchool(Roles.大长老, post)))
+            tsmi1_1.DropDownItems.Add(New ToolStripMenuItem(textlist(index - Departments.大长老一), Nothing, Sub(s, e) AddUnitToSchool(Roles.大长老, post)))
         Next
         tsmi1.DropDownItems.Add(tsmi1_1)
 
@@ -571,14 +571,14 @@ Public Class NewSchoolProperties
 
     Private Function ProcessBigElderMenuText() As List(Of String)
         Dim res As List(Of String) = New List(Of String)
-        For i As Integer = 10 To 11
+        For i As Integer = Departments.大长老一 To Departments.大长老二
             res.Add(_OrginalSchoolInfo.GetUnitNameByRoleAndPost(_GBInfo, Roles.大长老, i))
             ' Posts 10 and 11 take their labels from Departments; an occupied slot adds the
             ' holder's name after "替换".
-            If String.IsNullOrEmpty(res(i - 10)) Then
-                res(i - 10) = System.Enum.GetName(GetType(Departments), i)
+            If String.IsNullOrEmpty(res(i - Departments.大长老一)) Then
+                res(i - Departments.大长老一) = System.Enum.GetName(GetType(Departments), i)
             Else
-                res(i - 10) = String.Format("{0}，替换【{1}】", System.Enum.GetName(GetType(Departments), i), res(i - 10))
+                res(i - Departments.大长老一) = String.Format("{0}，替换【{1}】", System.Enum.GetName(GetType(Departments), i), res(i - Departments.大长老一))
             End If
         Next
         Return res

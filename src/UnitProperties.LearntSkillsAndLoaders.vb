@@ -372,7 +372,7 @@ Partial Public Class UnitProperties
     End Sub
 
     Private Sub LoadUnitAppearance(ByRef J As List(Of JObject))
-        For Each tb In GetAll(tcMain.TabPages(5), GetType(TextBox))
+        For Each tb In GetAll(tpAppearance, GetType(TextBox))
             Dim gtb As TextBox = CType(tb, TextBox)
             ' A textbox named "e_x" reads key x under q.e of this unit; names without an
             ' underscore are skipped.

@@ -96,7 +96,7 @@ Partial Public Class UnitProperties
         End Using
 
         Dim pControl As IntPtr = WindowFromPoint(MousePosition)
-        Dim iIdx As Integer = SendMessage(pControl, &H188, 0, 0)
+        Dim iIdx As Integer = SendMessage(pControl, LB_GETCURSEL, 0, 0)
 
         ' -1 means no item is hovered, so no tooltip is shown.
         If iIdx > -1 Then
@@ -125,7 +125,7 @@ Partial Public Class UnitProperties
         End Using
 
         Dim pControl As IntPtr = WindowFromPoint(MousePosition)
-        Dim iIdx As Integer = SendMessage(pControl, &H188, 0, 0)
+        Dim iIdx As Integer = SendMessage(pControl, LB_GETCURSEL, 0, 0)
 
         If iIdx > -1 Then
             If hIdx <> iIdx Then

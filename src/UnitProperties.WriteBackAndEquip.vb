@@ -224,7 +224,7 @@ Partial Public Class UnitProperties
     Private Function ChangeUnitAppearance(ByRef J As List(Of JObject)) As Boolean
         Dim q As String = $"allUnit.{_UnitIdentity}.q"
         Dim stat As Boolean = True
-        For Each tb In GetAll(tcMain.TabPages(5), GetType(TextBox))
+        For Each tb In GetAll(tpAppearance, GetType(TextBox))
             If tb.Name.Contains("_") Then
                 Dim tbname As String() = tb.Name.Split("_")
                 stat = stat And WriteBack(UnitData(J), $"{q}.{tbname(0)}", tbname(1), tb.Text)

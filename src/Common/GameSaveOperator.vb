@@ -7,7 +7,7 @@ Namespace Common
     Public Module GameSaveOperator
 
         ''' <summary>
-        ''' 存档文件按此顺序传入；索引7为DataBuildTown（宗门读取JObjects(7)的allBuild），其间的存档文件本库不读
+        ''' 存档文件按此顺序传入；索引7为DataBuildTown（宗门从中读取allBuild），其间的存档文件本库不读
         ''' </summary>
         Private ReadOnly DataOrgFilenames As String() = {"DataUnit", "DataWorld", "CacheData", Nothing, Nothing, Nothing, Nothing, "DataBuildTown"}
 
