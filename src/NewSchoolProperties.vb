@@ -603,7 +603,7 @@ Public Class NewSchoolProperties
                 _Unit_Changed.Add(UUID, 1)
             End If
             '向_OrginalSchoolInfo添加宗门单位
-            _OrginalSchoolInfo.AddUnit(_GBInfo.GlobalUnitUUIDIndex(UnitIndex), Role, Post)
+            _OrginalSchoolInfo.AddUnit(UUID, Role, Post)
             ShowUnits()
             _isChanged = True
         End If

@@ -16,7 +16,6 @@ Public Class SkillInfo
     Private _IfCreateBook As Boolean = False
     Private _On_Perfecting As Boolean = False
 
-    Dim dumptext As String
     Private Property ModifiedSkillData As New List(Of Integer)
     Public ReadOnly Property IfChanged As Boolean
     Public ReadOnly Property IfSaved As Boolean
@@ -63,7 +62,7 @@ Public Class SkillInfo
         If Not CreateBook Then
             ' Round-trips through JSON to get a separate copy, so edits here do not reach the
             ' caller's object.
-            SkillDetailInfo = CType(JObject.FromObject(_SkillDetailInfo), JToken).DeepClone.ToObject(Of SkillDetail)
+            SkillDetailInfo = JObject.FromObject(_SkillDetailInfo).DeepClone.ToObject(Of SkillDetail)
             InitSkillDataDisplay()
         Else
             SkillDetailInfo.SkillData.SoleID = SkillUUID
@@ -429,7 +428,7 @@ Public Class SkillInfo
     Private Sub InsertSpecialInfo(ByRef sd As SkillDetail, infoname As String, infovalue As String)
         Dim oDict As Dictionary(Of String, Dictionary(Of String, String)) = New Dictionary(Of String, Dictionary(Of String, String))
         If sd.ObjData.AllObject IsNot Nothing Then
-            oDict = CType(sd.ObjData.AllObject, JToken).ToObject(Of Dictionary(Of String, Dictionary(Of String, String)))
+            oDict = sd.ObjData.AllObject.ToObject(Of Dictionary(Of String, Dictionary(Of String, String)))
         End If
         If Not oDict.ContainsKey("") Then oDict.Add("", New Dictionary(Of String, String))
         ' Existing entries are kept; the named entry is added or overwritten.
@@ -449,7 +448,7 @@ Public Class SkillInfo
         ' from its first three values on the next edit. The returned record is a deep copy, and
         ' the special entries are added only to it.
         SkillDetailInfo.SkillData.Values = New List(Of Integer)(ModifiedSkillData)
-        GetEditSkillInfo = CType(JObject.FromObject(SkillDetailInfo), JToken).DeepClone.ToObject(Of SkillDetail)
+        GetEditSkillInfo = JObject.FromObject(SkillDetailInfo).DeepClone.ToObject(Of SkillDetail)
         FixNumrequiredSkill(GetEditSkillInfo)
     End Function
 
@@ -466,7 +465,7 @@ Public Class SkillInfo
         For Each ctrl In GetAll(gbSkillInfo, GetType(ComboBox))
             If ctrl.Name.Contains("cbProper_") Then
                 If CType(ctrl, ComboBox).SelectedIndex > 0 Then
-                    CTRLList.Add($"tbExpProper{CType(ctrl, ComboBox).Name.Replace("cbProper_", String.Empty)}")
+                    CTRLList.Add($"tbExpProper{ctrl.Name.Replace("cbProper_", String.Empty)}")
                 End If
             End If
         Next
@@ -475,7 +474,7 @@ Public Class SkillInfo
             For Each exp In CTRLList
                 gbSkillInfo.Controls(exp).Text = 600
             Next
-        ElseIf Not (cbPefectProper.Checked) Then
+        Else
             For Each exp In CTRLList
                 gbSkillInfo.Controls(exp).Text = 100
             Next

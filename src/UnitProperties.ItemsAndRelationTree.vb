@@ -291,9 +291,9 @@ Partial Public Class UnitProperties
         ' The list name is compared in lower case. Any other name leaves the result False.
         Select Case useName.ToLower
             Case "lvstorageitems"
-                CheckIfDH = IIf(_StorageIteminfoClasses(idx).w(1) = 5082066, True, False) '道魂第二个参数为5082066
+                CheckIfDH = (_StorageIteminfoClasses(idx).w(1) = 5082066) '道魂第二个参数为5082066
             Case "lvinventoryitems"
-                CheckIfDH = IIf(_InventoryIteminfoClasses(idx).w(1) = 5082066, True, False) '道魂第二个参数为5082066
+                CheckIfDH = (_InventoryIteminfoClasses(idx).w(1) = 5082066) '道魂第二个参数为5082066
         End Select
 
     End Function

@@ -14,8 +14,7 @@ Partial Public Class UnitProperties
     End Function
 
     Private Function ReplaceFunction(idx As Integer, UUID As String) As Boolean
-        Dim s = DataOperator.changeArrayItem(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.f", {idx}, {UUID})
-        Return s
+        Return DataOperator.changeArrayItem(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.f", {idx}, {UUID})
     End Function
 
     ''' <summary>
@@ -53,14 +52,13 @@ Partial Public Class UnitProperties
     End Sub
 
     Private Function GetSkillDisplay(skill As SkillDetail, Optional idx As Integer = 0, Optional displayEqup As Boolean = True) As String
-        Dim skilldisp As String
-        skilldisp &= $"{DataOperator.GetSkillGrade(CInt(skill.SkillData.Values(5)))}境 "
+        Dim skilldisp As String = $"{DataOperator.GetSkillGrade(skill.SkillData.Values(5))}境 "
         If _GBInfo.IDSkillNameInfo.ContainsKey(skill.SkillData.Values(4)) Then
-            skilldisp &= $"{DataOperator.GetSkillTypeName(CInt(_GBInfo.IDSkillCataInfo(skill.SkillData.Values(4))))} {_GBInfo.IDSkillNameInfo(skill.SkillData.Values(4))}"
+            skilldisp &= $"{DataOperator.GetSkillTypeName(_GBInfo.IDSkillCataInfo(skill.SkillData.Values(4)))} {_GBInfo.IDSkillNameInfo(skill.SkillData.Values(4))}"
         Else
             ' checkSkillExist matches this label by "未分类", and such skills are not opened for
             ' editing.
-            skilldisp &= $"未分类功法"
+            skilldisp &= "未分类功法"
         End If
 
         ' An idx of 0 means no number prefix; an idx of 2 gives "2.".
@@ -157,7 +155,7 @@ Partial Public Class UnitProperties
     Private Function CheckOrRemoveSkillEquiped(UUID As String, Optional ifRemove As Boolean = False) As Boolean
         Dim curActiSkill As Object, curSube As Object, curDesperate As Object, curSpace As Object, curFunctionInfos As Object
         Dim prevContainsFunctions As Boolean = False
-        Dim prevFuncExistIdx As Integer = False
+        Dim prevFuncExistIdx As Integer = 0
 
         curActiSkill = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.a")
         If Not curActiSkill = String.Empty AndAlso curActiSkill = UUID Then
@@ -295,10 +293,10 @@ Partial Public Class UnitProperties
         ' getSkillInfo reads through _LastEditSkillIdx, so the index must be set before the
         ' lookup.
         _LastEditSkillIdx = lbSkills.SelectedIndex
-        Dim j As New SkillDetail
+        Dim j As SkillDetail
         ' The editor gets a copy, so edits do not touch _UnitSkillInfos directly.
         Dim s = JObject.FromObject(getSkillInfo()).DeepClone
-        j = CType(s, JToken).ToObject(Of SkillDetail)()
+        j = s.ToObject(Of SkillDetail)()
         siSkillInfo.SetSkill(_GBInfo, False, j, j.SkillData.SoleID)
     End Sub
 
@@ -312,7 +310,7 @@ Partial Public Class UnitProperties
 
     Private Sub LoadRelationShipInfo(ByRef J As List(Of JObject))
         Dim CurRDL = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.x")
-        _RelationShip = CType(CType(CurRDL, JObject), JToken).ToObject(Of RelationShip)()
+        _RelationShip = CType(CurRDL, JObject).ToObject(Of RelationShip)()
         _RelationShip.SetGlobalInfo(_GBInfo)
         InitRelationShipInfoTreeview()
         ' Marked characters are read from DataWorld only for the player; if marksUnitID is
@@ -320,7 +318,7 @@ Partial Public Class UnitProperties
         If IsPlayer Then
             Dim _Markinfo = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataWorld")), "marksUnitID")
             If Not _Markinfo Is Nothing Then
-                _Marks_Units = CType(CType(_Markinfo, JArray), JToken).ToObject(Of List(Of String))()
+                _Marks_Units = CType(_Markinfo, JArray).ToObject(Of List(Of String))()
                 InitMarksList()
                 gbMarkUnit.Enabled = True
             End If
@@ -346,7 +344,7 @@ Partial Public Class UnitProperties
 
     Private Sub btnRemoveSelMark_Click(sender As Object, e As EventArgs) Handles btnRemoveSelMark.Click
         If lbMarkUnits.SelectedIndices.Count < 0 Then Exit Sub
-        Dim sms = CType(lbMarkUnits.SelectedIndices, System.Collections.ICollection).Cast(Of Integer)
+        Dim sms = lbMarkUnits.SelectedIndices.Cast(Of Integer)
         ' Indices are removed from highest to lowest so earlier removals don't shift the rest;
         ' with 1 and 3 selected, 3 goes first, then 1.
         sms = sms.Reverse
@@ -378,7 +376,7 @@ Partial Public Class UnitProperties
             ' underscore are skipped.
             If gtb.Name.Contains("_") Then
                 Dim tbname As String() = gtb.Name.Split("_")
-                gtb.Text = CStr(DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q.{tbname(0)}", $"{tbname(1)}"))
+                gtb.Text = CStr(DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q.{tbname(0)}", tbname(1)))
             End If
         Next
         Dim gb = CInt(DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q.e", "q"))
@@ -391,12 +389,12 @@ Partial Public Class UnitProperties
     Private Sub LoadItemInfo(ByRef J As List(Of JObject))
         If IsPlayer Then
             ' Storage items come from DataBuildTown, and only for the player.
-            _StorageIteminfo = CType(DataOperator.getStorageItems(J(GameSaveOperator.GetDataOrgFilenameIndex("DataBuildTown"))), JArray)
-            _StorageIteminfoClasses = CType(_StorageIteminfo, JToken).ToObject(Of List(Of ItemInfo))()
+            _StorageIteminfo = DataOperator.getStorageItems(J(GameSaveOperator.GetDataOrgFilenameIndex("DataBuildTown")))
+            _StorageIteminfoClasses = _StorageIteminfo.ToObject(Of List(Of ItemInfo))()
             LoadStorageItems()
         End If
         _InventoryIteminfo = CType(DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.z.allProps"), JArray)
-        _InventoryIteminfoClasses = CType(_InventoryIteminfo, JToken).ToObject(Of List(Of ItemInfo))()
+        _InventoryIteminfoClasses = _InventoryIteminfo.ToObject(Of List(Of ItemInfo))()
         LoadInventoryItems()
         UpdateInvSizeNotice()
     End Sub
@@ -405,7 +403,7 @@ Partial Public Class UnitProperties
         lvStorageItems.Items.Clear()
         Dim idx As Integer = 0
         For Each itm As ItemInfo In _StorageIteminfoClasses
-            Dim li As New ListViewItem($"{itm.w(1).ToString}")
+            Dim li As New ListViewItem(itm.w(1).ToString)
             ' w(0) holds the entry kind, w(1) the item ID, and w(2) the count.
             If itm.w(0) = 1 Then ' Items
                 If itm.w(1) = 5082066 Then
@@ -421,7 +419,7 @@ Partial Public Class UnitProperties
                 End If
                 li.SubItems.Add(itm.w(2))
             ElseIf itm.w(0) = 2 Then ' Skills.
-                li.Text = $"功法"
+                li.Text = "功法"
                 li.SubItems.Add("1")
             End If
             idx += 1

@@ -228,7 +228,7 @@ Partial Public Class UnitProperties
             If(senderComboBox.Items.Count > senderComboBox.MaxDropDownItems, SystemInformation.VerticalScrollBarWidth, 0)
 
         Dim newWidth As Integer
-        For Each s As String In CType(sender, ComboBox).Items
+        For Each s As String In senderComboBox.Items
             newWidth = CInt(g.MeasureString(s, itemFont).Width) + vertScrollBarWidth
             If maxWidth < newWidth Then
                 maxWidth = newWidth

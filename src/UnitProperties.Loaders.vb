@@ -16,7 +16,7 @@ Partial Public Class UnitProperties
         Dim i As Integer = 0
         Try
             For Each itm As ItemInfo In _InventoryIteminfoClasses
-                Dim lvi As New ListViewItem(String.Format("{0}", itm.w(1).ToString))
+                Dim lvi As New ListViewItem(itm.w(1).ToString)
                 ' Any other w(0) value keeps the raw id as text and gets no count column.
                 If itm.w(0) = 1 Then
                     ' This item id shows its three DH properties instead of its catalogue name.
@@ -169,7 +169,7 @@ Partial Public Class UnitProperties
                 ' under .q. Text boxes without an underscore are skipped.
                 If ctrl.Name.Contains("_") Then
                     Dim ids As String() = ctrl.Name.Split("_")
-                    ctrl.Text = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.q", _UnitIdentity), String.Format("{0}", ids(1)))
+                    ctrl.Text = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.q", _UnitIdentity), ids(1))
                 End If
             End If
         Next
@@ -251,7 +251,7 @@ Partial Public Class UnitProperties
             ' read as "2", "3" and "4". A gap in those keys gives Nothing for itm.
             Dim invCount As Integer = CType(temp, JToken).Children.Count + 1
             For inv As Integer = 2 To invCount
-                Dim itm As JToken = CType(temp, JToken)(String.Format("{0}", inv))
+                Dim itm As JToken = CType(temp, JToken)(CStr(inv))
                 lucks.Add(String.Format("{0} - {1}", CInt(itm("luck")), If(_GBInfo.IDAddLuckList.ContainsKey(itm("luck")), _GBInfo.IDAddLuckList(itm("luck")), CStr(itm("luck")))))
                 PlayerInfo.NPCAddLucks.Add(itm("luck"))
                 If luckIds IsNot Nothing Then
@@ -279,7 +279,7 @@ Partial Public Class UnitProperties
         ' that many entries.
         For i As Integer = 0 To uBound
             Dim ctrlName As String = String.Format("cbAddLuck_{0}", i)
-            Dim ctrl As ComboBox = gbAddLuck.Controls(String.Format("cbAddLuck_{0}", i))
+            Dim ctrl As ComboBox = gbAddLuck.Controls(ctrlName)
             ctrl.Enabled = True
             If ex(i).Trim <> String.Empty Then
                 ctrl.SelectedIndex = (ctrl.Items.IndexOf(ex(i)))
@@ -289,7 +289,6 @@ Partial Public Class UnitProperties
             ' This runs after the selection, so the text is still shown when IndexOf returns -1
             ' and the value is not in the list.
             ctrl.Text = ex(i)
-            ctrl = Nothing
         Next
 
     End Sub
@@ -342,7 +341,7 @@ Partial Public Class UnitProperties
 
         Dim invCount As Integer = CType(temp, JToken).Children.Count + 1
         For inv As Integer = 2 To invCount
-            Dim itm As JToken = CType(temp, JToken)(String.Format("{0}", inv))
+            Dim itm As JToken = CType(temp, JToken)(CStr(inv))
             Dim exName As String
             If Not _GBInfo.IDAddLuckList.TryGetValue(itm("luck"), exName) Then
                 exName = CInt(itm("luck"))
@@ -366,7 +365,7 @@ Partial Public Class UnitProperties
         ' Slots beyond PlayerInfo.AddLuck stay disabled from the loop above.
         For i As Integer = 0 To PlayerInfo.AddLuck - 1
             Dim ctrlName As String = String.Format("cbAddLuck_{0}", i)
-            Dim ctrl As ComboBox = gbAddLuck.Controls(String.Format("cbAddLuck_{0}", i))
+            Dim ctrl As ComboBox = gbAddLuck.Controls(ctrlName)
             ctrl.Enabled = True
             If ex(i).Trim <> String.Empty Then
                 ctrl.SelectedIndex = (ctrl.Items.IndexOf(ex(i)))
@@ -374,7 +373,6 @@ Partial Public Class UnitProperties
                 ctrl.Text = String.Empty
             End If
             ctrl.Text = ex(i)
-            ctrl = Nothing
         Next
 
     End Sub
@@ -430,7 +428,7 @@ Partial Public Class UnitProperties
 
     Private Sub LoadTaoistTitle(ByRef J As List(Of JObject))
         Dim titleEquiped As JArray = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.qt.w", _UnitIdentity))
-        If CType(titleEquiped, JContainer).Count > 0 Then
+        If titleEquiped.Count > 0 Then
             ' Only the first equipped title is kept. -1 marks none.
             _TaoistTitleEquiped = titleEquiped(0)
         Else

@@ -21,7 +21,7 @@ Partial Public Class UnitProperties
         ' entry is made, except for the player, whose relationship record gets IntimToPlayerUnit
         ' 200 instead.
         If CheckContainsKey(_RelationShip.OtherRelationships.Item("d"), OldOne) Then
-            Rename(_RelationShip.OtherRelationships.Item("d")($"{OldOne}"), $"{NewOne}")
+            Rename(_RelationShip.OtherRelationships.Item("d")(OldOne), NewOne)
         Else
             If NewOne <> _RelationShip.GetPlayerUUID() Then
                 AddNowRelation(NewOne)
@@ -55,7 +55,7 @@ Partial Public Class UnitProperties
                 RemoveDestUnitMarried(OldOne)
             Else
                 Dim R = GetUnitRelation(OldOne)
-                If R.Married = $"{_UnitIdentity}" Then
+                If R.Married = _UnitIdentity Then
                     R.Married = String.Empty
                     ReplaceRelation(OldOne, R)
                 End If
@@ -66,14 +66,14 @@ Partial Public Class UnitProperties
 
         If NewOne <> _RelationShip.GetPlayerUUID() Then
             Dim R = GetUnitRelation(NewOne)
-            R.Married = $"{_UnitIdentity}"
+            R.Married = _UnitIdentity
             ReplaceRelation(NewOne, R)
         Else
             Dim R = GetUnitRelation(NewOne)
             ' The player's existing marriage is kept; this unit is recorded only when the player
             ' has no partner.
             If R.Married = String.Empty OrElse R.Married Is Nothing Then
-                R.Married = $"{_UnitIdentity}"
+                R.Married = _UnitIdentity
                 ReplaceRelation(NewOne, R)
             End If
         End If
@@ -93,7 +93,7 @@ Partial Public Class UnitProperties
         If OldOne <> "" Then
             If CheckIfAlive(OldOne) Then
                 Dim R As RelationShip = GetUnitRelation(OldOne)
-                R.Lover.Remove($"{_UnitIdentity}")
+                R.Lover.Remove(_UnitIdentity)
                 ReplaceRelation(OldOne, R)
                 If OldOne <> _RelationShip.GetPlayerUUID() Then
                     RemoveDestUnitNowRelation(OldOne)
@@ -105,8 +105,8 @@ Partial Public Class UnitProperties
 
         If NewOne <> "" Then
             Dim R As RelationShip = GetUnitRelation(NewOne)
-            If R.Lover.IndexOf($"{_UnitIdentity}") = -1 Then
-                R.Lover.Add($"{_UnitIdentity}")
+            If R.Lover.IndexOf(_UnitIdentity) = -1 Then
+                R.Lover.Add(_UnitIdentity)
             End If
             ReplaceRelation(NewOne, R)
         End If
@@ -128,9 +128,9 @@ Partial Public Class UnitProperties
             If CheckIfAlive(OldOne) Then
                 Dim R As RelationShip = GetUnitRelation(OldOne)
                 If ifBack Then
-                    R.ChildrenBack.Remove($"{_UnitIdentity}")
+                    R.ChildrenBack.Remove(_UnitIdentity)
                 Else
-                    R.Children.Remove($"{_UnitIdentity}")
+                    R.Children.Remove(_UnitIdentity)
                 End If
 
                 ReplaceRelation(OldOne, R)
@@ -145,12 +145,12 @@ Partial Public Class UnitProperties
         If NewOne <> "" Then
             Dim R As RelationShip = GetUnitRelation(NewOne)
             If ifBack Then
-                If R.ChildrenBack.IndexOf($"{_UnitIdentity}") = -1 Then
-                    R.ChildrenBack.Add($"{_UnitIdentity}")
+                If R.ChildrenBack.IndexOf(_UnitIdentity) = -1 Then
+                    R.ChildrenBack.Add(_UnitIdentity)
                 End If
             Else
-                If R.Children.IndexOf($"{_UnitIdentity}") = -1 Then
-                    R.Children.Add($"{_UnitIdentity}")
+                If R.Children.IndexOf(_UnitIdentity) = -1 Then
+                    R.Children.Add(_UnitIdentity)
                 End If
             End If
             ReplaceRelation(NewOne, R)
@@ -171,9 +171,9 @@ Partial Public Class UnitProperties
         If CheckIfAlive(OldOne) Then
             Dim R As RelationShip = GetUnitRelation(OldOne)
             If ifBack Then
-                R.BrotherBack.Remove($"{_UnitIdentity}")
+                R.BrotherBack.Remove(_UnitIdentity)
             Else
-                R.Brother.Remove($"{_UnitIdentity}")
+                R.Brother.Remove(_UnitIdentity)
             End If
             ReplaceRelation(OldOne, R)
             If OldOne <> _RelationShip.GetPlayerUUID() Then
@@ -186,12 +186,12 @@ Partial Public Class UnitProperties
         If NewOne <> "" Then
             Dim R As RelationShip = GetUnitRelation(NewOne)
             If ifBack Then
-                If R.BrotherBack.IndexOf($"{_UnitIdentity}") = -1 Then
-                    R.BrotherBack.Add($"{_UnitIdentity}")
+                If R.BrotherBack.IndexOf(_UnitIdentity) = -1 Then
+                    R.BrotherBack.Add(_UnitIdentity)
                 End If
             Else
-                If R.Brother.IndexOf($"{_UnitIdentity}") = -1 Then
-                    R.Brother.Add($"{_UnitIdentity}")
+                If R.Brother.IndexOf(_UnitIdentity) = -1 Then
+                    R.Brother.Add(_UnitIdentity)
                 End If
             End If
             ReplaceRelation(NewOne, R)
@@ -212,9 +212,9 @@ Partial Public Class UnitProperties
         If CheckIfAlive(OldOne) Then
             Dim R As RelationShip = GetUnitRelation(OldOne)
             If ifBack Then
-                R.ParentBack.Remove($"{_UnitIdentity}")
+                R.ParentBack.Remove(_UnitIdentity)
             Else
-                R.Parent.Remove($"{_UnitIdentity}")
+                R.Parent.Remove(_UnitIdentity)
             End If
             ReplaceRelation(OldOne, R)
             If OldOne <> _RelationShip.GetPlayerUUID() Then
@@ -227,11 +227,11 @@ Partial Public Class UnitProperties
         If NewOne <> "" Then
             Dim R As RelationShip = GetUnitRelation(NewOne)
             If ifBack Then
-                If R.ParentBack.IndexOf($"{_UnitIdentity}") = -1 Then
-                    R.ParentBack.Add($"{_UnitIdentity}")
+                If R.ParentBack.IndexOf(_UnitIdentity) = -1 Then
+                    R.ParentBack.Add(_UnitIdentity)
                 End If
             Else
-                If R.Parent.IndexOf($"{_UnitIdentity}") = -1 Then
+                If R.Parent.IndexOf(_UnitIdentity) = -1 Then
                     ChangeUnitParent(R)
                 End If
             End If
@@ -254,9 +254,9 @@ Partial Public Class UnitProperties
         If CheckIfAlive(OldOne) Then
             Dim R As RelationShip = GetUnitRelation(OldOne)
             If ifMaster Then
-                R.Student.Remove($"{_UnitIdentity}")
+                R.Student.Remove(_UnitIdentity)
             Else
-                R.Master.Remove($"{_UnitIdentity}")
+                R.Master.Remove(_UnitIdentity)
             End If
 
             ReplaceRelation(OldOne, R)
@@ -270,12 +270,12 @@ Partial Public Class UnitProperties
         If NewOne <> "" Then
             Dim R As RelationShip = GetUnitRelation(NewOne)
             If ifMaster Then
-                If R.Student.IndexOf($"{_UnitIdentity}") = -1 Then
-                    R.Student.Add($"{_UnitIdentity}")
+                If R.Student.IndexOf(_UnitIdentity) = -1 Then
+                    R.Student.Add(_UnitIdentity)
                 End If
             Else
-                If R.Master.IndexOf($"{_UnitIdentity}") = -1 Then
-                    R.Master.Add($"{_UnitIdentity}")
+                If R.Master.IndexOf(_UnitIdentity) = -1 Then
+                    R.Master.Add(_UnitIdentity)
                 End If
             End If
             ReplaceRelation(NewOne, R)
@@ -309,7 +309,7 @@ Partial Public Class UnitProperties
                 ReplaceRelation(OldOne, R)
             Else
                 Dim R = GetUnitRelation(OldOne)
-                If R.Married = $"{_UnitIdentity}" Then
+                If R.Married = _UnitIdentity Then
                     R.Married = String.Empty
                     ReplaceRelation(OldOne, R)
                 End If
@@ -330,7 +330,7 @@ Partial Public Class UnitProperties
     Private Sub RemoveLover(OldOne As String)
         If CheckIfAlive(OldOne) Then
             Dim R = GetUnitRelation(OldOne)
-            R.Lover.Remove($"{_UnitIdentity}")
+            R.Lover.Remove(_UnitIdentity)
             ReplaceRelation(OldOne, R)
             If OldOne <> _RelationShip.GetPlayerUUID() Then
                 RemoveDestUnitNowRelation(OldOne)
@@ -345,9 +345,9 @@ Partial Public Class UnitProperties
         If CheckIfAlive(OldOne) Then
             Dim R = GetUnitRelation(OldOne)
             If ifBack Then
-                R.ChildrenBack.Remove($"{_UnitIdentity}")
+                R.ChildrenBack.Remove(_UnitIdentity)
             Else
-                R.Children.Remove($"{_UnitIdentity}")
+                R.Children.Remove(_UnitIdentity)
             End If
             ReplaceRelation(OldOne, R)
             If OldOne <> _RelationShip.GetPlayerUUID() Then
@@ -362,9 +362,9 @@ Partial Public Class UnitProperties
         If CheckIfAlive(OldOne) Then
             Dim R = GetUnitRelation(OldOne)
             If ifBack Then
-                R.BrotherBack.Remove($"{_UnitIdentity}")
+                R.BrotherBack.Remove(_UnitIdentity)
             Else
-                R.Brother.Remove($"{_UnitIdentity}")
+                R.Brother.Remove(_UnitIdentity)
             End If
             ReplaceRelation(OldOne, R)
             If OldOne <> _RelationShip.GetPlayerUUID() Then
@@ -379,9 +379,9 @@ Partial Public Class UnitProperties
         If CheckIfAlive(OldOne) Then
             Dim R = GetUnitRelation(OldOne)
             If ifBack Then
-                R.ParentBack.Remove($"{_UnitIdentity}")
+                R.ParentBack.Remove(_UnitIdentity)
             Else
-                R.Parent.Remove($"{_UnitIdentity}")
+                R.Parent.Remove(_UnitIdentity)
             End If
             ReplaceRelation(OldOne, R)
             If OldOne <> _RelationShip.GetPlayerUUID() Then
@@ -397,9 +397,9 @@ Partial Public Class UnitProperties
         If CheckIfAlive(OldOne) Then
             Dim R = GetUnitRelation(OldOne)
             If ifMaster Then
-                R.Student.Remove($"{_UnitIdentity}")
+                R.Student.Remove(_UnitIdentity)
             Else
-                R.Master.Remove($"{_UnitIdentity}")
+                R.Master.Remove(_UnitIdentity)
             End If
             ReplaceRelation(OldOne, R)
             If OldOne <> _RelationShip.GetPlayerUUID() Then
@@ -502,15 +502,12 @@ End Sub
 
     Private Sub btnAllExSkill_Click(sender As Object, e As EventArgs) Handles btnAllExSkill.Click
         Dim segs As Boolean = True
-        Dim temp As Boolean
         ' VB's And does not short-circuit, so both arrays are replaced even if the first
         ' replacement fails. Success is reported only if both calls returned True. The change goes
         ' straight into the DataWorld data, which is why the message says applying changes is not
         ' needed.
-        temp = segs And replaceArray(JInfo(GetDataOrgFilenameIndex("DataWorld")), "", "allArtistrySkillID", GetAllArtistrySkill)
-        segs = segs And temp
-        temp = segs And replaceArray(JInfo(GetDataOrgFilenameIndex("DataWorld")), "", "pillFormulas", GetAllPillFormula)
-        segs = segs And temp
+        segs = segs And replaceArray(JInfo(GetDataOrgFilenameIndex("DataWorld")), "", "allArtistrySkillID", GetAllArtistrySkill)
+        segs = segs And replaceArray(JInfo(GetDataOrgFilenameIndex("DataWorld")), "", "pillFormulas", GetAllPillFormula)
         If segs Then
             MsgBox($"一键激活全技艺满经验成功。{Environment.NewLine}无需点应用所有修改，直接写入存档即可生效。", MsgBoxStyle.Information, "创世")
         Else
@@ -591,7 +588,7 @@ End Sub
     End Sub
 
     Private Sub btnDumpCurrentUnit_Click(sender As Object, e As EventArgs) Handles btnDumpCurrentUnit.Click
-        Dim jo As JObject = CType(getUnitInfo(JInfo(GetDataOrgFilenameIndex("DataUnit")), UnitIdentity), JObject)
+        Dim jo As JObject = getUnitInfo(JInfo(GetDataOrgFilenameIndex("DataUnit")), UnitIdentity)
         DumpJToken(jo, Formatting.Indented)
     End Sub
 

@@ -38,11 +38,8 @@ Partial Public Class UnitProperties
 
         cboreleload = New ElriVelComboBox With {.Size = New Size(formUnitPick.ClientRectangle.Width, 29), .Location = New Point(0, listUnitPick.Height + 2)}
 
-        Dim BtnTemp As Button
-        BtnTemp = New Button With {.Text = "确定", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point(0, cboreleload.Top + cboreleload.Height + 2)}
-        btnSubmit = BtnTemp
-        BtnTemp = New Button With {.Text = "取消", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point((formUnitPick.ClientRectangle.Width / 2) + 1, btnSubmit.Location.Y)}
-        btnCancel = BtnTemp
+        btnSubmit = New Button With {.Text = "确定", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point(0, cboreleload.Top + cboreleload.Height + 2)}
+        btnCancel = New Button With {.Text = "取消", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point((formUnitPick.ClientRectangle.Width / 2) + 1, btnSubmit.Location.Y)}
 
         ' OK closes only when a row is selected, as a filter with no match leaves none.
         AddHandler btnSubmit.Click, Sub(senderr, ee)
@@ -113,7 +110,7 @@ Partial Public Class UnitProperties
             selection = _Editing_Relationship_Node.Parent.Index
         End If
         Dim ParentIndex As Integer = _Editing_Relationship_Node.Index
-        Dim selectUnitUUID As Integer = CInt(AddOrReplaceUnit(IIf(selection = 0, True, False)))
+        Dim selectUnitUUID As Integer = CInt(AddOrReplaceUnit(selection = 0))
         If selectUnitUUID = -2 Then Return
 
         ' The clash check runs only when the picked unit is the player and the category is not
@@ -298,7 +295,7 @@ Partial Public Class UnitProperties
                 ' before the colon.
                 Dim NodeText As String() = _Editing_Relationship_Node.Text.Split(":")
                 RaiseUnit = _RelationShip.GetUUIDFromName(NodeText(0))
-                CType(_RelationShip.OtherRelationships("d"), JObject).Property($"{_RelationShip.GetUUIDFromName(NodeText(0))}").Remove()
+                CType(_RelationShip.OtherRelationships("d"), JObject).Property(_RelationShip.GetUUIDFromName(NodeText(0))).Remove()
 
             Case Else
                 RaiseUnit = ""
@@ -321,7 +318,7 @@ Partial Public Class UnitProperties
         ' Parent mode, with its "无" row, is used for both birth and adoptive parents here. In
         ' ModifyUnit it is used only for birth parents.
         ' Cancel (-2) and "无" (-1) add no one.
-        Dim selectUnitUUID As Integer = CInt(AddOrReplaceUnit(IIf(selection = 0 Or selection = 4, True, False)))
+        Dim selectUnitUUID As Integer = CInt(AddOrReplaceUnit(selection = 0 Or selection = 4))
         If selectUnitUUID < 0 Then Return
 
         If selection <> 7 And _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID) = _RelationShip.GetPlayerUUID Then
@@ -363,7 +360,7 @@ Partial Public Class UnitProperties
                     MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))}】父母数量达到上限{Environment.NewLine}请先移除该角色父母其中一个", vbOKOnly, "创世")
                     Return
                 Else
-                    AddChildren(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), IIf(selection = 5, True, False))
+                    AddChildren(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), selection = 5)
                     If selection = 5 Then
                         _RelationShip.ChildrenBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
                     Else
@@ -371,7 +368,7 @@ Partial Public Class UnitProperties
                     End If
                 End If
             Case 3, 6
-                AddBrother(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), IIf(selection = 6, True, False))
+                AddBrother(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), selection = 6)
                 If selection = 6 Then
                     _RelationShip.BrotherBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
                 Else
@@ -379,7 +376,7 @@ Partial Public Class UnitProperties
                 End If
 
             Case 9, 10
-                AddMasterAndStudent(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), IIf(selection = 9, True, False))
+                AddMasterAndStudent(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), selection = 9)
                 If selection = 9 Then
                     _RelationShip.Master.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) '单向关系，smc不检测所以需要及时记录
                 Else
@@ -409,8 +406,8 @@ Partial Public Class UnitProperties
     Private Sub RemoveDestUnitNowRelation(DestUnit As String)
         Dim TempUnit As RelationShip = DataOperator.getProperty(JInfo.Item(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{DestUnit}.x").ToObject(Of RelationShip)
 
-        If CheckContainsKey(CType(TempUnit.OtherRelationships("d"), JObject), $"{_UnitIdentity}") Then
-            CType(TempUnit.OtherRelationships("d"), JObject).Remove($"{_UnitIdentity}")
+        If CheckContainsKey(CType(TempUnit.OtherRelationships("d"), JObject), _UnitIdentity) Then
+            CType(TempUnit.OtherRelationships("d"), JObject).Remove(_UnitIdentity)
             ReplaceRelation(DestUnit, TempUnit)
         End If
     End Sub
@@ -422,9 +419,9 @@ Partial Public Class UnitProperties
         '写入目标角色的对象关系表
         Dim TempUnit As RelationShip = DataOperator.getProperty(JInfo.Item(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{DestUnit}.x").ToObject(Of RelationShip)
 
-        If CheckContainsKey(CType(TempUnit.OtherRelationships("d"), JObject), $"{_UnitIdentity}") = False Then
+        If CheckContainsKey(CType(TempUnit.OtherRelationships("d"), JObject), _UnitIdentity) = False Then
             ' A new entry starts at 100. An existing entry is left with its value.
-            CType(TempUnit.OtherRelationships("d"), JObject).Add($"{_UnitIdentity}", CInt(100))
+            CType(TempUnit.OtherRelationships("d"), JObject).Add(_UnitIdentity, 100)
             ReplaceRelation(DestUnit, TempUnit)
         End If
     End Sub
@@ -440,21 +437,19 @@ Partial Public Class UnitProperties
     ''' nothing until passed to ReplaceRelation.
     ''' </summary>
     Private Function GetUnitRelation(UnitUUID As String) As RelationShip
-        Dim TempUnit As RelationShip = DataOperator.getProperty(JInfo.Item(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{UnitUUID}.x").ToObject(Of RelationShip)
-        Return TempUnit
+        Return DataOperator.getProperty(JInfo.Item(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{UnitUUID}.x").ToObject(Of RelationShip)
     End Function
 
     Private Sub ReplaceRelation(UnitUUID As String, relation As RelationShip)
         'Checked 已通过。2020年10月15日
         '把目标角色对象关系替换掉
-        If CheckContainsKey(CType(relation.OtherRelationships("d"), JObject), $"{_RelationShip.GetPlayerUUID}") Then
-            CType(relation.OtherRelationships("d"), JObject).Remove($"{_RelationShip.GetPlayerUUID}")
+        If CheckContainsKey(CType(relation.OtherRelationships("d"), JObject), _RelationShip.GetPlayerUUID) Then
+            CType(relation.OtherRelationships("d"), JObject).Remove(_RelationShip.GetPlayerUUID)
         End If
 
         ' GetUnitRelation works on a deserialized copy, so changes reach the save data only when
         ' written back through here.
-        Dim ReplaceRelation As JToken = JToken.FromObject(relation)
-        DataOperator.replaceProperty(JInfo.Item(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{UnitUUID}", "x", ReplaceRelation)
+        DataOperator.replaceProperty(JInfo.Item(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{UnitUUID}", "x", JToken.FromObject(relation))
     End Sub
 
     ''' <summary>
@@ -466,7 +461,7 @@ Partial Public Class UnitProperties
         For Each NowParent As String In Unit.Parent
             If NowParent = "" Then
                 Unit.Parent.RemoveAt(Unit.Parent.IndexOf(NowParent))
-                Unit.Parent.Add($"{_UnitIdentity}")
+                Unit.Parent.Add(_UnitIdentity)
                 Exit For
             End If
         Next
@@ -487,15 +482,15 @@ Partial Public Class UnitProperties
                 counter += 1
             End If
         Next
-        CheckParentFull = IIf(counter = 2, True, False)
+        CheckParentFull = (counter = 2)
 
     End Function
 
     Private Sub AddNowRelation(NewOne As String)
         '写入玩家的对象关系表
-        If CheckContainsKey(_RelationShip.OtherRelationships("d"), $"{NewOne}") = False Then
+        If CheckContainsKey(_RelationShip.OtherRelationships("d"), NewOne) = False Then
             ' Other bonds added from this side also start at 100.
-            CType(_RelationShip.OtherRelationships("d"), JObject).Add($"{NewOne}", CInt(100))
+            CType(_RelationShip.OtherRelationships("d"), JObject).Add(NewOne, 100)
         End If
     End Sub
 
@@ -507,13 +502,13 @@ Partial Public Class UnitProperties
         '添加婚姻
         If NewOne <> _RelationShip.GetPlayerUUID Then
             Dim Unit As RelationShip = GetUnitRelation(NewOne)
-            Unit.Married = $"{_UnitIdentity}"
+            Unit.Married = _UnitIdentity
 
             ReplaceRelation(NewOne, Unit)
         Else
             Dim Me_Self_as_RelationShip As RelationShip = GetUnitRelation(NewOne)
             If Me_Self_as_RelationShip.Married = String.Empty Or Me_Self_as_RelationShip.Married Is Nothing Then
-                Me_Self_as_RelationShip.Married = $"{_UnitIdentity}"
+                Me_Self_as_RelationShip.Married = _UnitIdentity
                 ReplaceRelation(NewOne, Me_Self_as_RelationShip)
             Else
                 '代表之前完全有婚姻
@@ -534,8 +529,8 @@ Partial Public Class UnitProperties
         Dim Unit As RelationShip = GetUnitRelation(NewOne)
 
         ' The Add* methods skip duplicates, so adding the same unit twice leaves one back-link.
-        If Not (Unit.Lover.IndexOf($"{_UnitIdentity}") >= 0) Then
-            Unit.Lover.Add($"{_UnitIdentity}")
+        If Not (Unit.Lover.IndexOf(_UnitIdentity) >= 0) Then
+            Unit.Lover.Add(_UnitIdentity)
         End If
 
         ReplaceRelation(NewOne, Unit)
@@ -554,7 +549,7 @@ Partial Public Class UnitProperties
 
             '首先 为选择对象添加关系
             If ifBack Then
-                If Not (Unit.ChildrenBack.IndexOf($"{_UnitIdentity}") >= 0) Then Unit.ChildrenBack.Add($"{_UnitIdentity}")
+                If Not (Unit.ChildrenBack.IndexOf(_UnitIdentity) >= 0) Then Unit.ChildrenBack.Add(_UnitIdentity)
             End If
 
             ReplaceRelation(NewOne, Unit)
@@ -574,9 +569,9 @@ Partial Public Class UnitProperties
 
             '首先 为选择对象添加关系
             If ifBack Then
-                If Not (Unit.BrotherBack.IndexOf($"{_UnitIdentity}") >= 0) Then Unit.BrotherBack.Add($"{_UnitIdentity}")
+                If Not (Unit.BrotherBack.IndexOf(_UnitIdentity) >= 0) Then Unit.BrotherBack.Add(_UnitIdentity)
             Else
-                If Not (Unit.Brother.IndexOf($"{_UnitIdentity}") >= 0) Then Unit.Brother.Add($"{_UnitIdentity}")
+                If Not (Unit.Brother.IndexOf(_UnitIdentity) >= 0) Then Unit.Brother.Add(_UnitIdentity)
             End If
 
             ReplaceRelation(NewOne, Unit)
@@ -596,11 +591,11 @@ Partial Public Class UnitProperties
 
             '首先 为选择对象添加关系
             If ifBack Then
-                If Not (Unit.ParentBack.IndexOf($"{_UnitIdentity}") >= 0) Then Unit.ParentBack.Add($"{_UnitIdentity}")
+                If Not (Unit.ParentBack.IndexOf(_UnitIdentity) >= 0) Then Unit.ParentBack.Add(_UnitIdentity)
             Else
                 ' The child gets this unit appended to its Parent list, not placed into an empty
                 ' slot.
-                If Not (Unit.Parent.IndexOf($"{_UnitIdentity}") >= 0) Then Unit.Parent.Add($"{_UnitIdentity}")
+                If Not (Unit.Parent.IndexOf(_UnitIdentity) >= 0) Then Unit.Parent.Add(_UnitIdentity)
             End If
 
             ReplaceRelation(NewOne, Unit)
@@ -622,10 +617,10 @@ Partial Public Class UnitProperties
             ' into its Student list, and the reverse for a student.
             If ifMaster Then
                 '选择对象是师父，玩家为学生
-                If Not (Unit.Student.IndexOf($"{_UnitIdentity}") >= 0) Then Unit.Student.Add($"{_UnitIdentity}")
+                If Not (Unit.Student.IndexOf(_UnitIdentity) >= 0) Then Unit.Student.Add(_UnitIdentity)
             Else
                 '选择对象是学生，玩家为师父
-                If Not (Unit.Master.IndexOf($"{_UnitIdentity}") >= 0) Then Unit.Master.Add($"{_UnitIdentity}")
+                If Not (Unit.Master.IndexOf(_UnitIdentity) >= 0) Then Unit.Master.Add(_UnitIdentity)
             End If
 
             ReplaceRelation(NewOne, Unit)

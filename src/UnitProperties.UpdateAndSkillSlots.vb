@@ -513,10 +513,10 @@ Partial Public Class UnitProperties
 			Dim skd As SkillHelper.SkillDetail = _UnitSkillInfos(Skill)
 			' Values(4) is the skill category. Category 4 skills are offered in all eight
 			' inner-function slots.
-			Dim siCata As Integer = CInt(skd.SkillData.Values(4))
+			Dim siCata As Integer = skd.SkillData.Values(4)
 			If Not _GBInfo.IDSkillCataInfo.ContainsKey(siCata) _
 				Then Continue For
-			Select Case _GBInfo.IDSkillCataInfo(CInt(skd.SkillData.Values(4)))
+			Select Case _GBInfo.IDSkillCataInfo(siCata)
 				Case 1
 					SetMenuItem("flbLeft", skd)
 				Case 2
@@ -633,7 +633,7 @@ Partial Public Class UnitProperties
 			ShowText(flbSpace, {"身法", SID, SSoleID})
 
 			For i As Integer = 0 To 7
-				Dim gSoleID As String = .InnerFunctions(i).ToString.Trim()
+				Dim gSoleID As String = .InnerFunctions(i).Trim()
 
 				On Error Resume Next
 				SID = "无"

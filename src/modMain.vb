@@ -133,13 +133,13 @@ Module modMain
         If index >= 0 AndAlso index < CType(sender, ListBox).Items.Count Then
 
             '绘制文字区域背景,Violet紫色,AliceBlue浅蓝
-            Dim itemColor = IIf(isSeleced, Color.Violet, Color.AliceBlue)
+            Dim itemColor = If(isSeleced, Color.Violet, Color.AliceBlue)
             Dim itemBrush As New SolidBrush(itemColor)
             e.Graphics.FillRectangle(itemBrush, e.Bounds)
 
             '绘制文本
             Dim itemText As String = CType(sender, ListBox).Items(e.Index).ToString
-            Dim drawFont As Font = New Font("宋体", 9, CType(IIf(isSeleced, FontStyle.Bold, FontStyle.Regular), FontStyle))
+            Dim drawFont As Font = New Font("宋体", 9, If(isSeleced, FontStyle.Bold, FontStyle.Regular))
 
             Dim drawFormat As New StringFormat
             drawFormat.Alignment = StringAlignment.Center
@@ -176,7 +176,7 @@ Module modMain
         If index >= 0 AndAlso index < CType(sender, ListBox).Items.Count Then
 
             '绘制文字区域背景,Violet紫色,AliceBlue浅蓝
-            Dim itemWidgth = IIf(isSeleced, Color.Violet, Color.AliceBlue)
+            Dim itemWidgth = If(isSeleced, Color.Violet, Color.AliceBlue)
             Dim itemBrush As New SolidBrush(itemWidgth)
             e.Graphics.FillRectangle(itemBrush, e.Bounds)
 
@@ -191,7 +191,7 @@ Module modMain
             Else
                 itemText = itemsText
             End If
-            Dim drawFont As Font = New Font("宋体", 9, CType(IIf(isSeleced, FontStyle.Bold, FontStyle.Regular), FontStyle))
+            Dim drawFont As Font = New Font("宋体", 9, If(isSeleced, FontStyle.Bold, FontStyle.Regular))
 
             Dim drawFormat As New StringFormat
             drawFormat.Alignment = StringAlignment.Center
