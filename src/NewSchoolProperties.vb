@@ -315,9 +315,9 @@ Public Class NewSchoolProperties
         lbUnitPick.DrawMode = DrawMode.OwnerDrawFixed
         lbUnitPick.ItemHeight = 23
         AddHandler lbUnitPick.DrawItem, AddressOf modMain.LB_DrawItem
-        Dim tbUnitFilter As ElriVelComboBox = New ElriVelComboBox With {.Size = New Size(formNewUnit.ClientRectangle.Width, 29), .Location = New Point(0, lbUnitPick.Height + 2)}
+        Dim cbUnitFilter As ElriVelComboBox = New ElriVelComboBox With {.Size = New Size(formNewUnit.ClientRectangle.Width, 29), .Location = New Point(0, lbUnitPick.Height + 2)}
 
-        Dim btnOK As Button = New Button With {.Text = "确定", .Size = New Size(formNewUnit.ClientRectangle.Width / 2 - 1, 29), .Location = New Point(0, tbUnitFilter.Top + tbUnitFilter.Height + 2)}
+        Dim btnOK As Button = New Button With {.Text = "确定", .Size = New Size(formNewUnit.ClientRectangle.Width / 2 - 1, 29), .Location = New Point(0, cbUnitFilter.Top + cbUnitFilter.Height + 2)}
         Dim btnCan As Button = New Button With {.Text = "取消", .Size = New Size(formNewUnit.ClientRectangle.Width / 2 - 1, 29), .Location = New Point(formNewUnit.ClientRectangle.Width / 2 + 1, btnOK.Location.Y)}
         Dim result As Integer
 
@@ -329,11 +329,11 @@ Public Class NewSchoolProperties
                                         formNewUnit.Close()
                                     End If
                                 End Sub
-        AddHandler tbUnitFilter.TextChanged, Sub()
+        AddHandler cbUnitFilter.TextChanged, Sub()
                                                  For Each item As String In lbUnitPick.Items
                                                      ' Moves the selection to the first entry containing
                                                      ' the text. The list itself is never filtered.
-                                                     If item.Contains(tbUnitFilter.Text) Then
+                                                     If item.Contains(cbUnitFilter.Text) Then
                                                          lbUnitPick.SelectedIndex = lbUnitPick.Items.IndexOf(item)
                                                          Exit For
                                                      End If
@@ -341,7 +341,7 @@ Public Class NewSchoolProperties
                                              End Sub
 
         formNewUnit.Controls.Add(lbUnitPick)
-        formNewUnit.Controls.Add(tbUnitFilter)
+        formNewUnit.Controls.Add(cbUnitFilter)
         formNewUnit.Controls.Add(btnOK)
         formNewUnit.Controls.Add(btnCan)
         formNewUnit.StartPosition = FormStartPosition.CenterScreen
@@ -415,9 +415,9 @@ Public Class NewSchoolProperties
     ''' </summary>
     Public Sub DoSaveChange(Optional ByVal ifPrompt As Boolean = True)
         '执行单位修改动作
-        Dim sType As SchoolInfo = Linq.JObject.FromObject(_OrginalSchoolInfo).DeepClone.ToObject(Of SchoolInfo)
+        Dim schoolCopy As SchoolInfo = Linq.JObject.FromObject(_OrginalSchoolInfo).DeepClone.ToObject(Of SchoolInfo)
 
-        RaiseEvent SaveSchoolInfo(SchoolID, sType, _Unit_Changed, ifPrompt)
+        RaiseEvent SaveSchoolInfo(SchoolID, schoolCopy, _Unit_Changed, ifPrompt)
         _isChanged = False
     End Sub
 
@@ -472,8 +472,8 @@ Public Class NewSchoolProperties
                                                                       End Sub))
         tsmi1.DropDownItems.Add(New ToolStripSeparator)
         ' With a leader present the caption names the person who will be replaced.
-        Dim SlogonStr As String = IIf(String.IsNullOrEmpty(_OrginalSchoolInfo.NpcSchoolMain), "宗主", String.Format("替换宗主【{0}】", _OrginalSchoolInfo.GetUnitNameByRoleAndPost(_GBInfo, Roles.宗主, 1)))
-        tsmi1.DropDownItems.Add(New ToolStripMenuItem(SlogonStr, Nothing, Sub(s, e)
+        Dim SchoolMainText As String = IIf(String.IsNullOrEmpty(_OrginalSchoolInfo.NpcSchoolMain), "宗主", String.Format("替换宗主【{0}】", _OrginalSchoolInfo.GetUnitNameByRoleAndPost(_GBInfo, Roles.宗主, 1)))
+        tsmi1.DropDownItems.Add(New ToolStripMenuItem(SchoolMainText, Nothing, Sub(s, e)
                                                                               AddUnitToSchool(Roles.宗主, 1)
                                                                           End Sub))
         tsmi1.DropDownItems.Add(New ToolStripSeparator)

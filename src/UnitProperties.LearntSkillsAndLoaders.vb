@@ -56,8 +56,8 @@ Partial Public Class UnitProperties
         If _GBInfo.IDSkillNameInfo.ContainsKey(skill.SkillData.Values(4)) Then
             skilldisp &= $"{DataOperator.GetSkillTypeName(_GBInfo.IDSkillCataInfo(skill.SkillData.Values(4)))} {_GBInfo.IDSkillNameInfo(skill.SkillData.Values(4))}"
         Else
-            ' checkSkillExist matches this label by "未分类", and such skills are not opened for
-            ' editing.
+            ' checkSkillUnclassified matches this label by "未分类", and such skills are not opened
+            ' for editing.
             skilldisp &= "未分类功法"
         End If
 
@@ -113,14 +113,14 @@ Partial Public Class UnitProperties
             UUIDExist = CheckSkillUUIDExist(uUUID)
         Loop Until Not UUIDExist
 
-        Dim _ComModify = AddLearntSkill(uUUID)
-        If _ComModify.GetType = GetType(SkillDetail) Then
-            _UnitSkillInfos.Add(CType(_ComModify, SkillDetail).SkillData.SoleID, CType(_ComModify, SkillDetail))
+        Dim learnResult = AddLearntSkill(uUUID)
+        If learnResult.GetType = GetType(SkillDetail) Then
+            _UnitSkillInfos.Add(CType(learnResult, SkillDetail).SkillData.SoleID, CType(learnResult, SkillDetail))
             RefreshSkillList()
             _Changed = True
         Else
             ' The extra reason text is added only when the result is Abort.
-            MsgBox($"{IIf(_ComModify = DialogResult.Abort, "因未选择技能信息，", String.Empty)}技能生成已取消", vbExclamation, "创世")
+            MsgBox($"{IIf(learnResult = DialogResult.Abort, "因未选择技能信息，", String.Empty)}技能生成已取消", vbExclamation, "创世")
         End If
     End Sub
 
@@ -153,33 +153,33 @@ Partial Public Class UnitProperties
     ''' skipped, so an empty UUID never counts as equipped.
     ''' </summary>
     Private Function CheckOrRemoveSkillEquiped(UUID As String, Optional ifRemove As Boolean = False) As Boolean
-        Dim curActiSkill As Object, curSube As Object, curDesperate As Object, curSpace As Object, curFunctionInfos As Object
+        Dim curMainSkill As Object, curSubSkill As Object, curUltimate As Object, curBodyStep As Object, curFunctionInfos As Object
         Dim prevContainsFunctions As Boolean = False
         Dim prevFuncExistIdx As Integer = 0
 
-        curActiSkill = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.a")
-        If Not curActiSkill = String.Empty AndAlso curActiSkill = UUID Then
+        curMainSkill = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.a")
+        If Not curMainSkill = String.Empty AndAlso curMainSkill = UUID Then
             If ifRemove Then
                 DataOperator.changeKeyValueString(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "a", String.Empty)
             End If
             Return True
         End If
-        curSube = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.s")
-        If Not curSube = String.Empty AndAlso curSube = UUID Then
+        curSubSkill = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.s")
+        If Not curSubSkill = String.Empty AndAlso curSubSkill = UUID Then
             If ifRemove Then
                 DataOperator.changeKeyValueString(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "s", String.Empty)
             End If
             Return True
         End If
-        curDesperate = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.d")
-        If Not curDesperate = String.Empty AndAlso curDesperate = UUID Then
+        curUltimate = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.d")
+        If Not curUltimate = String.Empty AndAlso curUltimate = UUID Then
             If ifRemove Then
                 DataOperator.changeKeyValueString(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "d", String.Empty)
             End If
             Return True
         End If
-        curSpace = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.g")
-        If Not curSpace = String.Empty AndAlso curSpace = UUID Then
+        curBodyStep = DataOperator.getProperty(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.g")
+        If Not curBodyStep = String.Empty AndAlso curBodyStep = UUID Then
             If ifRemove Then
                 DataOperator.changeKeyValueString(JInfo(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "g", String.Empty)
             End If
@@ -222,61 +222,61 @@ Partial Public Class UnitProperties
     ''' caller tells them apart by type.
     ''' </summary>
     Private Function AddLearntSkill(NewSkillUUID As String)
-        Dim dv = New SkillInfo(_GBInfo, True,, NewSkillUUID)
-        Dim dw As New Form
-        ' The extra 32 pixels hold the button row, which is placed at dv.Height with 28-pixel
-        ' buttons.
-        dw.ClientSize = New Size(dv.Size.Width, dv.Size.Height + 32)
-        dw.Text = "学习新技能"
-        dw.FormBorderStyle = FormBorderStyle.FixedDialog
-        dw.MaximizeBox = False
-        dw.MinimizeBox = False
-        dw.ShowInTaskbar = False
-        dw.ShowIcon = False
-        dw.StartPosition = FormStartPosition.CenterScreen
+        Dim skillEditor = New SkillInfo(_GBInfo, True,, NewSkillUUID)
+        Dim formLearnSkill As New Form
+        ' The extra 32 pixels hold the button row, which is placed at skillEditor.Height with
+        ' 28-pixel buttons.
+        formLearnSkill.ClientSize = New Size(skillEditor.Size.Width, skillEditor.Size.Height + 32)
+        formLearnSkill.Text = "学习新技能"
+        formLearnSkill.FormBorderStyle = FormBorderStyle.FixedDialog
+        formLearnSkill.MaximizeBox = False
+        formLearnSkill.MinimizeBox = False
+        formLearnSkill.ShowInTaskbar = False
+        formLearnSkill.ShowIcon = False
+        formLearnSkill.StartPosition = FormStartPosition.CenterScreen
 
-        Dim dwb As New Button With {.Text = "取消",
+        Dim btnCancel As New Button With {.Text = "取消",
                                     .Size = New Size(130, 28),
-                                    .Location = New Point(dv.Width - 132, dv.Height)}
-        Dim dwd As New Button With {.Text = "确定",
+                                    .Location = New Point(skillEditor.Width - 132, skillEditor.Height)}
+        Dim btnOK As New Button With {.Text = "确定",
                                     .Size = New Size(130, 28),
-                                    .Location = New Point(dv.Width - 266, dv.Height)}
+                                    .Location = New Point(skillEditor.Width - 266, skillEditor.Height)}
 
         Dim res As New SkillDetail With {.CrazyID = 0}
         ' A failed check exits without setting DialogResult, so the dialog stays open for
         ' correction.
-        AddHandler dwd.Click,
+        AddHandler btnOK.Click,
             Sub()
-                If dv.SkillUsing = False Then
+                If skillEditor.SkillUsing = False Then
                     MsgBox($"尚未创建该技能的成长信息！请点击""成长""并创建一项成长信息", vbExclamation + vbOKOnly, "创世")
                     Exit Sub
                 End If
-                If Not dv.ValidateFinal Then
+                If Not skillEditor.ValidateFinal Then
                     MsgBox($"信息存在异常或不完全，请检查所有需要设置的项目", vbExclamation + vbOKOnly, "创世")
                     Exit Sub
                 End If
-                dw.DialogResult = DialogResult.OK
-                dw.Close()
+                formLearnSkill.DialogResult = DialogResult.OK
+                formLearnSkill.Close()
             End Sub
-        dw.Controls.AddRange({dv, dwb, dwd})
-        dw.CancelButton = dwb
-        If dw.ShowDialog = DialogResult.OK Then
+        formLearnSkill.Controls.AddRange({skillEditor, btnCancel, btnOK})
+        formLearnSkill.CancelButton = btnCancel
+        If formLearnSkill.ShowDialog = DialogResult.OK Then
             ' The JSON round trip yields a separate SkillDetail, detached from the editor control.
-            res = JObject.FromObject(dv.GetEditSkillInfo).DeepClone.ToObject(Of SkillDetail)()
-            If dv.IfFullExp Then
+            res = JObject.FromObject(skillEditor.GetEditSkillInfo).DeepClone.ToObject(Of SkillDetail)()
+            If skillEditor.IfFullExp Then
                 ' When the full-experience option is set, experience is stored as 9999999.
                 res.Exp = 9999999
             End If
-            dw.Dispose()
+            formLearnSkill.Dispose()
             Return res
         Else
             ' A form shown with ShowDialog is not disposed on close; its result stays readable.
-            dw.Dispose()
-            Return dw.DialogResult
+            formLearnSkill.Dispose()
+            Return formLearnSkill.DialogResult
         End If
     End Function
 
-    Private Sub lbSkills_Sic(sender As Object, e As EventArgs) Handles lbSkills.SelectedIndexChanged
+    Private Sub lbSkills_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbSkills.SelectedIndexChanged
         ' The editor is cleared only when the selection moves off the skill being edited.
         If Not lbSkills.SelectedIndex = _LastEditSkillIdx Then
             siSkillInfo.ClearContents()
@@ -286,7 +286,7 @@ Partial Public Class UnitProperties
     Private Sub lbSkills_Doubleclick(sender As Object, e As MouseEventArgs) Handles lbSkills.MouseDoubleClick
         If lbSkills.SelectedIndex < 0 Then Exit Sub
         If siSkillInfo.IsLoading Then Exit Sub
-        If checkSkillExist(lbSkills.SelectedItem.ToString) Then
+        If checkSkillUnclassified(lbSkills.SelectedItem.ToString) Then
             siSkillInfo.ClearContents()
             Exit Sub
         End If
@@ -304,7 +304,7 @@ Partial Public Class UnitProperties
         Return _UnitSkillInfos(_UnitSkillInfos.Keys.ToArray()(_LastEditSkillIdx))
     End Function
 
-    Private Function checkSkillExist(name As String) As Boolean
+    Private Function checkSkillUnclassified(name As String) As Boolean
         Return name.Contains("未分类")
     End Function
 

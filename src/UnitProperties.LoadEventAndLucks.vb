@@ -204,13 +204,13 @@ Partial Public Class UnitProperties
         AddHandler lbTaoistTitle.DrawItem, AddressOf LB_DrawItem
         cbSH.Items.AddRange(SHLists.ToArray)
         initSearchCB()
-        sizenDropDown()
+        EnableAutoDropDownWidth()
         ' This is set only after lists are filled and handlers are wired, so handlers can ignore
         ' events raised during setup.
         _InitState = True
         Me.ResumeLayout()
     End Sub
-    Private Sub sizenDropDown()
+    Private Sub EnableAutoDropDownWidth()
         For Each c As ComboBox In GetAll(Me, GetType(ComboBox))
             AddHandler c.DropDown, AddressOf AdjustWidthComboBox_DropDown
         Next

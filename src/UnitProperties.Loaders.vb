@@ -87,7 +87,7 @@ Partial Public Class UnitProperties
         Dim tempName As Object = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.q.q", _UnitIdentity))
         ' IIf evaluates both arguments, so the two-part name array is cast and indexed even for
         ' the player.
-        Dim engName As Object = IIf(IsPlayer, DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("CacheData")), "name"), String.Concat((TryCast(tempName, JArray))(0).ToString, (TryCast(tempName, JArray))(1).ToString))
+        Dim fullName As Object = IIf(IsPlayer, DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("CacheData")), "name"), String.Concat((TryCast(tempName, JArray))(0).ToString, (TryCast(tempName, JArray))(1).ToString))
         Dim grade As Object = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.q", _UnitIdentity), "d")
         Dim school As Object = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}", _UnitIdentity), "u")
         Dim type As Object = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.qe", _UnitIdentity), "u")
@@ -110,7 +110,7 @@ Partial Public Class UnitProperties
         End Select
         ' Grades start at 1 and the combo at 0, so grade 1 selects index 0.
         _School_Id = school.ToString : _Orginal_Grade_Index = grade : cbLevels.SelectedIndex = (_Orginal_Grade_Index - 1)
-        PlayerInfo = New ModifiedData(_UnitIdentity, tempName, engName, False)
+        PlayerInfo = New ModifiedData(_UnitIdentity, tempName, fullName, False)
         schoolName = "散修"
         ' An empty or unknown school id leaves the default name.
         If Not String.IsNullOrEmpty(_School_Id) Then
@@ -124,13 +124,13 @@ Partial Public Class UnitProperties
         tbFirstName.Text = PlayerInfo.OriginalName(0) : tbLastName.Text = PlayerInfo.OriginalName(1)
 
         ' Update Tao settings
-        Dim Tao_Index As Integer
+        Dim SH_Index As Integer
         ' The SH selector is enabled only above grade 26 and only when the unit has a b entry. Its
         ' index goes straight to cbSH.
         If grade > 26 Then
             If DataOperator.checkKeyExist(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}", _UnitIdentity), "b") Then
-                Tao_Index = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}", _UnitIdentity), "b").ToObject(Of SHInfo).index
-                _Orginal_SH_Index = Tao_Index : cbSH.SelectedIndex = Tao_Index : cbSH.Enabled = True : _Is_SHEnabled = True
+                SH_Index = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}", _UnitIdentity), "b").ToObject(Of SHInfo).index
+                _Orginal_SH_Index = SH_Index : cbSH.SelectedIndex = SH_Index : cbSH.Enabled = True : _Is_SHEnabled = True
             Else
                 cbSH.Enabled = False : _Is_SHEnabled = False
             End If
@@ -201,13 +201,13 @@ Partial Public Class UnitProperties
 
     Private Sub LoadTalentedNPCAddLucks(ByRef J As List(Of JObject))
         Dim lbAddLucksCount As Integer
-        Dim AddLucksID As New List(Of String)
-        Dim AddLucksID2 As New List(Of Integer)
+        Dim AddLuckNames As New List(Of String)
+        Dim AddLuckIDs As New List(Of Integer)
         Dim ExtensionUnlocksID As New List(Of String)
 
         PlayerInfo.NPCAddLucks.Clear()
 
-        ParseNPCAddLucks(J, AddLucksID, AddLucksID2, lbAddLucksCount)
+        ParseNPCAddLucks(J, AddLuckNames, AddLuckIDs, lbAddLucksCount)
 
         If TalentType = 2 Then
             Dim temp As Object = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.q.qn", _UnitIdentity))
@@ -217,7 +217,7 @@ Partial Public Class UnitProperties
                 ' Only six-digit ids beginning with 7 that are not already in the add-luck list
                 ' count as extended entries.
                 If luckId.ToString.Length = 6 And luckId.ToString.StartsWith("7") Then
-                    If AddLucksID2.Contains(luckId) Then
+                    If AddLuckIDs.Contains(luckId) Then
                         Continue For
                     Else
                         Dim addLuck As String
@@ -240,7 +240,7 @@ Partial Public Class UnitProperties
         PlayerInfo.NPCAddLuck = lbAddLucksCount
         PlayerInfo.ReplaceAddLucks.Clear()
 
-        ActiveNPCAddLuckModify(AddLucksID)
+        ActiveNPCAddLuckModify(AddLuckNames)
     End Sub
 
     Private Sub ParseNPCAddLucks(ByRef J As List(Of JObject), ByRef lucks As List(Of String), Optional ByRef luckIds As List(Of Integer) = Nothing, Optional ByRef i As Integer = Nothing)
@@ -264,7 +264,7 @@ Partial Public Class UnitProperties
         End If
     End Sub
 
-    Private Sub ActiveNPCAddLuckModify(ex As List(Of String), Optional isAdjust As Boolean = False)
+    Private Sub ActiveNPCAddLuckModify(lucks As List(Of String), Optional isAdjust As Boolean = False)
         ' Note: ComboBox Index starts at 0
         'Disable all combobox
         For Each ctrl As System.Windows.Forms.ComboBox In GetAll(gbAddLuck, GetType(System.Windows.Forms.ComboBox))
@@ -274,21 +274,21 @@ Partial Public Class UnitProperties
         Dim uBound As Object
         ' When adjusting, the slot count comes from the list itself rather than from the stored
         ' NPCAddLuck count.
-        uBound = IIf(isAdjust, ex.Count - 1, PlayerInfo.NPCAddLuck - 1)
-        ' The first uBound+1 combos named cbAddLuck_0 upward must exist, and ex must hold at least
-        ' that many entries.
+        uBound = IIf(isAdjust, lucks.Count - 1, PlayerInfo.NPCAddLuck - 1)
+        ' The first uBound+1 combos named cbAddLuck_0 upward must exist, and lucks must hold at
+        ' least that many entries.
         For i As Integer = 0 To uBound
             Dim ctrlName As String = String.Format("cbAddLuck_{0}", i)
             Dim ctrl As ComboBox = gbAddLuck.Controls(ctrlName)
             ctrl.Enabled = True
-            If ex(i).Trim <> String.Empty Then
-                ctrl.SelectedIndex = (ctrl.Items.IndexOf(ex(i)))
+            If lucks(i).Trim <> String.Empty Then
+                ctrl.SelectedIndex = (ctrl.Items.IndexOf(lucks(i)))
             Else
                 ctrl.Text = String.Empty
             End If
             ' This runs after the selection, so the text is still shown when IndexOf returns -1
             ' and the value is not in the list.
-            ctrl.Text = ex(i)
+            ctrl.Text = lucks(i)
         Next
 
     End Sub
@@ -296,20 +296,20 @@ Partial Public Class UnitProperties
 
     Private Sub LoadAddLucks(ByRef J As List(Of JObject))
         Dim lbAddLucksCount As Integer
-        Dim AddLucksID As New List(Of String)
-        Dim AddLucksID2 As New List(Of Integer)
+        Dim AddLuckNames As New List(Of String)
+        Dim AddLuckIDs As New List(Of Integer)
         Dim ExtensionUnlocksID As New List(Of String)
 
         PlayerInfo.ExistAddLucks.Clear()
 
-        ParsePlayerAddLucks(J, AddLucksID, AddLucksID2, lbAddLucksCount)
+        ParsePlayerAddLucks(J, AddLuckNames, AddLuckIDs, lbAddLucksCount)
 
         Dim temp As Object = DataOperator.getProperty(J(GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), String.Format("allUnit.{0}.q.qn", _UnitIdentity))
         Dim luckId As Integer
         For Each item In CType(temp, JArray)
             luckId = item("q")
             If luckId.ToString.Length = 6 And luckId.ToString.StartsWith("7") Then
-                If AddLucksID2.Contains(luckId) Then
+                If AddLuckIDs.Contains(luckId) Then
                     Continue For
                 Else
                     Dim addLuck As String
@@ -329,7 +329,7 @@ Partial Public Class UnitProperties
         PlayerInfo.AddLuck = lbAddLucksCount
         PlayerInfo.ReplaceAddLucks.Clear()
 
-        ActiveAddLuckModify(AddLucksID)
+        ActiveAddLuckModify(AddLuckNames)
         GC.Collect()
     End Sub
 
@@ -355,7 +355,7 @@ Partial Public Class UnitProperties
         Next
     End Sub
 
-    Private Sub ActiveAddLuckModify(ex As List(Of String))
+    Private Sub ActiveAddLuckModify(lucks As List(Of String))
         ' Note: ComboBox Index starts at 0
         'Disable all combobox
         For Each ctrl As System.Windows.Forms.ComboBox In GetAll(gbAddLuck, GetType(System.Windows.Forms.ComboBox))
@@ -367,12 +367,12 @@ Partial Public Class UnitProperties
             Dim ctrlName As String = String.Format("cbAddLuck_{0}", i)
             Dim ctrl As ComboBox = gbAddLuck.Controls(ctrlName)
             ctrl.Enabled = True
-            If ex(i).Trim <> String.Empty Then
-                ctrl.SelectedIndex = (ctrl.Items.IndexOf(ex(i)))
+            If lucks(i).Trim <> String.Empty Then
+                ctrl.SelectedIndex = (ctrl.Items.IndexOf(lucks(i)))
             Else
                 ctrl.Text = String.Empty
             End If
-            ctrl.Text = ex(i)
+            ctrl.Text = lucks(i)
         Next
 
     End Sub

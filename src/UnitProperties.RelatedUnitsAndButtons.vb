@@ -26,7 +26,7 @@ Partial Public Class UnitProperties
             If NewOne <> _RelationShip.GetPlayerUUID() Then
                 AddNowRelation(NewOne)
             Else
-                ChangeUintToPlayer(NewOne, 200)
+                ChangeIntimToPlayer(NewOne, 200)
             End If
         End If
 
@@ -36,7 +36,7 @@ Partial Public Class UnitProperties
     ''' As with every edit here, the record fetched with GetUnitRelation is written back with
     ''' ReplaceRelation.
     ''' </summary>
-    Private Sub ChangeUintToPlayer(UUID As String, Rel As Double)
+    Private Sub ChangeIntimToPlayer(UUID As String, Rel As Double)
         Dim R As RelationShip = GetUnitRelation(UUID)
         R.IntimToPlayerUnit = Rel
         ReplaceRelation(UUID, R)
@@ -601,7 +601,7 @@ End Sub
     ''' The heart combos follow the box even during init. The conversion itself runs only for user
     ''' changes and never for the player.
     ''' </summary>
-    Private Sub cbIsTalent_CheckedChanged(sender As Object, e As EventArgs) Handles chkIsTalent.CheckedChanged
+    Private Sub chkIsTalent_CheckedChanged(sender As Object, e As EventArgs) Handles chkIsTalent.CheckedChanged
         cbTaoistHeart.Enabled = chkIsTalent.Checked
         cbTaoistHeartGrade.Enabled = chkIsTalent.Checked
         If _IsOnInit = False Then

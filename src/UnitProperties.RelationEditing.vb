@@ -21,7 +21,7 @@ Partial Public Class UnitProperties
         formUnitPick.Text = $"选择{IIf(ifParent, "义父母", String.Empty)}角色/NPC"
 
         Dim listUnitPick As ListBox
-        Dim cboreleload As ElriVelComboBox
+        Dim cbUnitFilter As ElriVelComboBox
         listUnitPick = New ListBox With {.Size = New Size(formUnitPick.ClientRectangle.Width, 234), .Location = New Point(0, 0), .Name = "UnitPick", .BorderStyle = BorderStyle.None}
         If ifParent = True Then
             listUnitPick.Items.Add("无")
@@ -36,9 +36,9 @@ Partial Public Class UnitProperties
         Dim DictUnit As New Dictionary(Of String, String)
         AddHandler listUnitPick.DrawItem, AddressOf modMain.LB_DrawItem
 
-        cboreleload = New ElriVelComboBox With {.Size = New Size(formUnitPick.ClientRectangle.Width, 29), .Location = New Point(0, listUnitPick.Height + 2)}
+        cbUnitFilter = New ElriVelComboBox With {.Size = New Size(formUnitPick.ClientRectangle.Width, 29), .Location = New Point(0, listUnitPick.Height + 2)}
 
-        btnSubmit = New Button With {.Text = "确定", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point(0, cboreleload.Top + cboreleload.Height + 2)}
+        btnSubmit = New Button With {.Text = "确定", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point(0, cbUnitFilter.Top + cbUnitFilter.Height + 2)}
         btnCancel = New Button With {.Text = "取消", .Size = New Size((formUnitPick.ClientRectangle.Width / 2) - 1, 29), .Location = New Point((formUnitPick.ClientRectangle.Width / 2) + 1, btnSubmit.Location.Y)}
 
         ' OK closes only when a row is selected, as a filter with no match leaves none.
@@ -48,13 +48,13 @@ Partial Public Class UnitProperties
 
         ' Typing lists only the units whose name contains the text, with their UUIDs in DictUnit in
         ' list order; with the text cleared the whole list, "无" included, comes back.
-        AddHandler cboreleload.TextChanged,
+        AddHandler cbUnitFilter.TextChanged,
             Sub(ss, ee)
                 DictUnit.Clear()
                 listUnitPick.Items.Clear()
-                If ifParent AndAlso String.IsNullOrEmpty(cboreleload.Text) Then listUnitPick.Items.Add("无")
+                If ifParent AndAlso String.IsNullOrEmpty(cbUnitFilter.Text) Then listUnitPick.Items.Add("无")
                 For Each unit As KeyValuePair(Of String, String) In _GBInfo.GlobalUnitList
-                    If unit.Value.Contains(cboreleload.Text) Then
+                    If unit.Value.Contains(cbUnitFilter.Text) Then
                         DictUnit.Add(unit.Key, unit.Value)
                         listUnitPick.Items.Add(unit.Value)
                     End If
@@ -63,7 +63,7 @@ Partial Public Class UnitProperties
             End Sub
 
         formUnitPick.Controls.Add(listUnitPick)
-        formUnitPick.Controls.Add(cboreleload)
+        formUnitPick.Controls.Add(cbUnitFilter)
         formUnitPick.Controls.Add(btnSubmit)
         formUnitPick.Controls.Add(btnCancel)
         formUnitPick.StartPosition = FormStartPosition.CenterScreen
@@ -71,7 +71,7 @@ Partial Public Class UnitProperties
 
         If formUnitPick.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             ' With no text in the box, the list selection decides the result.
-            If String.IsNullOrEmpty(cboreleload.Text) Then
+            If String.IsNullOrEmpty(cbUnitFilter.Text) Then
                 '单击时没有随机文本，则判断
                 If ifParent Then
                     '如果是选择义父母，那需要判断是不是选择了空对象。因为列表中的第一个为空选项.-
@@ -110,26 +110,26 @@ Partial Public Class UnitProperties
             selection = _Editing_Relationship_Node.Parent.Index
         End If
         Dim ParentIndex As Integer = _Editing_Relationship_Node.Index
-        Dim selectUnitUUID As Integer = CInt(AddOrReplaceUnit(selection = 0))
-        If selectUnitUUID = -2 Then Return
+        Dim selectUnitIndex As Integer = CInt(AddOrReplaceUnit(selection = 0))
+        If selectUnitIndex = -2 Then Return
 
         ' The clash check runs only when the picked unit is the player and the category is not
         ' spouse. Category 12 is skipped here because it has its own duplicate check below.
         ' -1 ("无", birth parents only) clears the slot and names no unit.
-        If selection <> 7 AndAlso selectUnitUUID >= 0 AndAlso _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID) = _RelationShip.GetPlayerUUID Then
-            If selection < 12 AndAlso CheckExistRelationship(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) Then
-                MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))}】已存在于其他关系中，修改终止", vbOKOnly, "创世")
+        If selection <> 7 AndAlso selectUnitIndex >= 0 AndAlso _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex) = _RelationShip.GetPlayerUUID Then
+            If selection < 12 AndAlso CheckExistRelationship(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)) Then
+                MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))}】已存在于其他关系中，修改终止", vbOKOnly, "创世")
                 Return
             End If
         End If
 
-        tbRelationName.Text = If(selectUnitUUID >= 0, _GBInfo.GlobalUnitList.Values.ToArray()(selectUnitUUID), String.Empty)
-        tbRelationUUID.Text = If(selectUnitUUID >= 0, _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), String.Empty)
+        tbRelationName.Text = If(selectUnitIndex >= 0, _GBInfo.GlobalUnitList.Values.ToArray()(selectUnitIndex), String.Empty)
+        tbRelationUUID.Text = If(selectUnitIndex >= 0, _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), String.Empty)
 
         Select Case selection
             Case 0, 4
                 '父母
-                If selectUnitUUID = -1 Then
+                If selectUnitIndex = -1 Then
                     If selection = 4 Then
                         ' Each Change* call gets the old value before the slot is overwritten, so
                         ' it can still reach the previously linked unit.
@@ -145,63 +145,63 @@ Partial Public Class UnitProperties
 
                 Else
                     If selection = 4 Then
-                        ChangeParent(_RelationShip.ParentBack.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), True)
-                        _RelationShip.ParentBack.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                        ChangeParent(_RelationShip.ParentBack.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), True)
+                        _RelationShip.ParentBack.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                     Else
-                        ChangeParent(_RelationShip.Parent.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), False)
-                        _RelationShip.Parent.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                        ChangeParent(_RelationShip.Parent.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), False)
+                        _RelationShip.Parent.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                     End If
                 End If
 
             Case 7
                 '配偶
-                ChangeMarriage(_RelationShip.Married, _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
-                _RelationShip.Married = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                ChangeMarriage(_RelationShip.Married, _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
+                _RelationShip.Married = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
 
             Case 8
                 '情人
-                ChangeLover(_RelationShip.Lover.Item(ParentIndex), ParentIndex, _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
-                _RelationShip.Lover.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                ChangeLover(_RelationShip.Lover.Item(ParentIndex), ParentIndex, _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
+                _RelationShip.Lover.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
 
             Case 1, 5
                 '子女
-                If selection = 1 And CheckParentFull(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) = True Then
-                    MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))}】父母数量达到上限{Environment.NewLine}请先移除该角色父母其中一个", vbOKOnly, "创世")
+                If selection = 1 And CheckParentFull(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)) = True Then
+                    MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))}】父母数量达到上限{Environment.NewLine}请先移除该角色父母其中一个", vbOKOnly, "创世")
                     Return
                 Else
                     If selection = 5 Then
-                        ChangeChildren(_RelationShip.ChildrenBack.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), True)
-                        _RelationShip.ChildrenBack.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                        ChangeChildren(_RelationShip.ChildrenBack.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), True)
+                        _RelationShip.ChildrenBack.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                     Else
-                        ChangeChildren(_RelationShip.Children.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), False)
-                        _RelationShip.Children.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                        ChangeChildren(_RelationShip.Children.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), False)
+                        _RelationShip.Children.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                     End If
                 End If
 
             Case 3, 6
                 '兄弟姐妹
                 If selection = 6 Then
-                    ChangeBrother(_RelationShip.BrotherBack.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), True)
-                    _RelationShip.BrotherBack.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                    ChangeBrother(_RelationShip.BrotherBack.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), True)
+                    _RelationShip.BrotherBack.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                 Else
-                    ChangeBrother(_RelationShip.Brother.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), False)
-                    _RelationShip.Brother.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                    ChangeBrother(_RelationShip.Brother.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), False)
+                    _RelationShip.Brother.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                 End If
 
             Case 9, 10
                 '师徒。单向关系，smc不检测所以需要及时记录
                 If selection = 9 Then
-                    ChangeMasterAndStudent(_RelationShip.Master.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), True)
-                    _RelationShip.Master.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                    ChangeMasterAndStudent(_RelationShip.Master.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), True)
+                    _RelationShip.Master.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                 Else
-                    ChangeMasterAndStudent(_RelationShip.Student.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), False)
-                    _RelationShip.Student.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                    ChangeMasterAndStudent(_RelationShip.Student.Item(ParentIndex), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), False)
+                    _RelationShip.Student.Item(ParentIndex) = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                 End If
 
             Case 12
                 Dim NodeText As String() = _Editing_Relationship_Node.Text.Split(":")
-                If CheckContainsKey(_RelationShip.OtherRelationships("d"), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) = False Then
-                    ChangeNowRelation(_RelationShip.GetUUIDFromName(NodeText(0)), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                If CheckContainsKey(_RelationShip.OtherRelationships("d"), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)) = False Then
+                    ChangeNowRelation(_RelationShip.GetUUIDFromName(NodeText(0)), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
                 Else
                     MsgBox("已存在相同角色", vbOKOnly, "创世")
                     Return
@@ -215,7 +215,7 @@ Partial Public Class UnitProperties
         tvRelationship.SelectedNode = tvRelationship.Nodes.Item(selection).Nodes.Item(ParentIndex)
         tvRelationship.Focus()
 
-        If selectUnitUUID >= 0 Then RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+        If selectUnitIndex >= 0 Then RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
     End Sub
 
     Private Sub RemoveUnit(sender As Object, e As EventArgs) Handles tsmiRemoveRelation.Click
@@ -318,30 +318,30 @@ Partial Public Class UnitProperties
         ' Parent mode, with its "无" row, is used for both birth and adoptive parents here. In
         ' ModifyUnit it is used only for birth parents.
         ' Cancel (-2) and "无" (-1) add no one.
-        Dim selectUnitUUID As Integer = CInt(AddOrReplaceUnit(selection = 0 Or selection = 4))
-        If selectUnitUUID < 0 Then Return
+        Dim selectUnitIndex As Integer = CInt(AddOrReplaceUnit(selection = 0 Or selection = 4))
+        If selectUnitIndex < 0 Then Return
 
-        If selection <> 7 And _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID) = _RelationShip.GetPlayerUUID Then
-            If selection < 12 And CheckExistRelationship(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) = True Then
-                MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))}】已存在于其他关系中，修改终止", vbOKOnly, "创世")
+        If selection <> 7 And _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex) = _RelationShip.GetPlayerUUID Then
+            If selection < 12 And CheckExistRelationship(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)) = True Then
+                MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))}】已存在于其他关系中，修改终止", vbOKOnly, "创世")
                 Return
             End If
         End If
 
-        tbRelationName.Text = _GBInfo.GlobalUnitList.Values.ToArray()(selectUnitUUID)
-        tbRelationUUID.Text = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+        tbRelationName.Text = _GBInfo.GlobalUnitList.Values.ToArray()(selectUnitIndex)
+        tbRelationUUID.Text = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
 
         Select Case selection
             Case 4
                 ' A unit can have at most two adoptive parents. The target's record is linked
                 ' before this list is appended.
                 If _RelationShip.ParentBack.Count < 2 Then
-                    AddParent(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), True)
+                    AddParent(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), True)
                 Else
                     MsgBox("义父母数量达到上限", vbOKOnly, "创世")
                     Return
                 End If
-                _RelationShip.ParentBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                _RelationShip.ParentBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
             Case 7 '婚姻
                 ' A spouse counts as set only when the stored value is six characters long, the
                 ' same length CheckParentFull treats as a real UUID.
@@ -349,42 +349,42 @@ Partial Public Class UnitProperties
                     MsgBox("禁止重婚", vbOKOnly, "创世")
                     Return
                 Else
-                    AddMarriage(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
-                    _RelationShip.Married = _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)
+                    AddMarriage(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
+                    _RelationShip.Married = _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)
                 End If
             Case 8
-                AddLover(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
-                _RelationShip.Lover.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                AddLover(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
+                _RelationShip.Lover.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
             Case 1, 5
-                If selection = 1 And CheckParentFull(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) = True Then
-                    MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))}】父母数量达到上限{Environment.NewLine}请先移除该角色父母其中一个", vbOKOnly, "创世")
+                If selection = 1 And CheckParentFull(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)) = True Then
+                    MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))}】父母数量达到上限{Environment.NewLine}请先移除该角色父母其中一个", vbOKOnly, "创世")
                     Return
                 Else
-                    AddChildren(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), selection = 5)
+                    AddChildren(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), selection = 5)
                     If selection = 5 Then
-                        _RelationShip.ChildrenBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                        _RelationShip.ChildrenBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
                     Else
-                        _RelationShip.Children.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                        _RelationShip.Children.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
                     End If
                 End If
             Case 3, 6
-                AddBrother(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), selection = 6)
+                AddBrother(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), selection = 6)
                 If selection = 6 Then
-                    _RelationShip.BrotherBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                    _RelationShip.BrotherBack.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
                 Else
-                    _RelationShip.Brother.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                    _RelationShip.Brother.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
                 End If
 
             Case 9, 10
-                AddMasterAndStudent(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID), selection = 9)
+                AddMasterAndStudent(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex), selection = 9)
                 If selection = 9 Then
-                    _RelationShip.Master.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) '单向关系，smc不检测所以需要及时记录
+                    _RelationShip.Master.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)) '单向关系，smc不检测所以需要及时记录
                 Else
-                    _RelationShip.Student.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                    _RelationShip.Student.Add(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
                 End If
             Case 12
-                If CheckContainsKey(_RelationShip.OtherRelationships("d"), _GBInfo.GlobalUnitUUIDIndex(selectUnitUUID)) = False Then
-                    AddNowRelation(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+                If CheckContainsKey(_RelationShip.OtherRelationships("d"), _GBInfo.GlobalUnitUUIDIndex(selectUnitIndex)) = False Then
+                    AddNowRelation(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
                 Else
                     MsgBox("已存在相同角色", vbOKOnly, "创世")
                     Return
@@ -400,7 +400,7 @@ Partial Public Class UnitProperties
         tvRelationship.SelectedNode = tvRelationship.Nodes(selection).Nodes(Count - 1)
         tvRelationship.Focus()
 
-        RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(selectUnitUUID))
+        RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(selectUnitIndex))
     End Sub
 
     Private Sub RemoveDestUnitNowRelation(DestUnit As String)
@@ -506,10 +506,10 @@ Partial Public Class UnitProperties
 
             ReplaceRelation(NewOne, Unit)
         Else
-            Dim Me_Self_as_RelationShip As RelationShip = GetUnitRelation(NewOne)
-            If Me_Self_as_RelationShip.Married = String.Empty Or Me_Self_as_RelationShip.Married Is Nothing Then
-                Me_Self_as_RelationShip.Married = _UnitIdentity
-                ReplaceRelation(NewOne, Me_Self_as_RelationShip)
+            Dim PlayerRelationShip As RelationShip = GetUnitRelation(NewOne)
+            If PlayerRelationShip.Married = String.Empty Or PlayerRelationShip.Married Is Nothing Then
+                PlayerRelationShip.Married = _UnitIdentity
+                ReplaceRelation(NewOne, PlayerRelationShip)
             Else
                 '代表之前完全有婚姻
             End If

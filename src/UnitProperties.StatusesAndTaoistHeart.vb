@@ -202,23 +202,22 @@ Partial Public Class UnitProperties
     ''' </summary>
     Private Sub ChangeTaoistHeart(Optional ifChangeTalent As Boolean = False, Optional IDIdx As Integer = -1, Optional GradeIdx As Integer = -1)
         '抛出序ID
-        Dim ifChangeIdx As Integer = IIf(ifChangeTalent, IDIdx, cbTaoistHeart.SelectedIndex)
-        Dim ifChangeID As Integer = _GBInfo.IDTaoistHeartInfo.Keys.ToList()(ifChangeIdx)
-        Dim ifChangeGradeIdx As Integer = IIf(ifChangeTalent, GradeIdx, cbTaoistHeartGrade.SelectedIndex)
+        Dim heartIdx As Integer = IIf(ifChangeTalent, IDIdx, cbTaoistHeart.SelectedIndex)
+        Dim heartID As Integer = _GBInfo.IDTaoistHeartInfo.Keys.ToList()(heartIdx)
+        Dim heartGradeIdx As Integer = IIf(ifChangeTalent, GradeIdx, cbTaoistHeartGrade.SelectedIndex)
 
-        Dim currGradeEffID As Integer = GameSaveOperator.TaoistHeartGradeIndex(ifChangeGradeIdx)
+        Dim currGrade As Integer = GameSaveOperator.TaoistHeartGradeIndex(heartGradeIdx)
         Dim currStatusList As New List(Of Integer)
-        Dim selLearnedSkillStatusID As Integer = GameSaveOperator.TaoistHeartGradeStatusID(ifChangeGradeIdx)
+        Dim selLearnedSkillStatusID As Integer = GameSaveOperator.TaoistHeartGradeStatusID(heartGradeIdx)
 
         '计算该道心的所有正面
-        If currGradeEffID = 3 Then '一种属性+大与2，3，4时
-            ' Grade effect 3 gets a fixed set: level effects 4 and 5 plus this heart's own skill
-            ' status.
-            currStatusList = New List(Of Integer) From {GameSaveOperator.TaoistHeartLevelEffectID(4), GameSaveOperator.TaoistHeartLevelEffectID(5), _GBInfo.IDTaoistHeartSkillInfo(ifChangeID)}
+        If currGrade = 3 Then '一种属性+大与2，3，4时
+            ' Grade 3 gets a fixed set: level effects 4 and 5 plus this heart's own skill status.
+            currStatusList = New List(Of Integer) From {GameSaveOperator.TaoistHeartLevelEffectID(4), GameSaveOperator.TaoistHeartLevelEffectID(5), _GBInfo.IDTaoistHeartSkillInfo(heartID)}
         Else
             ' Other grades collect level effects 3 up to the grade index, skipping zero entries. A
             ' grade index below 3 gives an empty list.
-            For i As Integer = 3 To ifChangeGradeIdx
+            For i As Integer = 3 To heartGradeIdx
                 If GameSaveOperator.TaoistHeartLevelEffectID(i) = 0 Then Continue For
                 currStatusList.Add(GameSaveOperator.TaoistHeartLevelEffectID(i))
             Next
@@ -227,24 +226,24 @@ Partial Public Class UnitProperties
 
         '写入数据
         If ifChangeTalent = True Then
-            _TaoistHeartInfo = New TaoistHeartInfo(ifChangeID, currGradeEffID, currStatusList.ToArray(), selLearnedSkillStatusID)
+            _TaoistHeartInfo = New TaoistHeartInfo(heartID, currGrade, currStatusList.ToArray(), selLearnedSkillStatusID)
         Else
             ' This path changes the existing _TaoistHeartInfo in place, so it must already be set.
-            _TaoistHeartInfo.SetTaoistHeart(ifChangeID, currGradeEffID, currStatusList.ToArray(), selLearnedSkillStatusID)
+            _TaoistHeartInfo.SetTaoistHeart(heartID, currGrade, currStatusList.ToArray(), selLearnedSkillStatusID)
         End If
 
 
         '先来一个遍历，清除道心相关的所有气运
-        Dim NonTaoistHeartBasedStatus As New List(Of Integer)
-        ' Despite its name, this list holds the statuses to remove: any grade, level-effect or
-        ' heart-skill status. They are gathered first and removed in a second loop, so the list
-        ' being walked is not changed during the walk.
+        Dim TaoistHeartBasedStatus As New List(Of Integer)
+        ' The statuses to remove: any grade, level-effect or heart-skill status. They are gathered
+        ' first and removed in a second loop, so the list being walked is not changed during the
+        ' walk.
         For Each Status As Integer In _StatusInfo.StatusIDList
             If GameSaveOperator.TaoistHeartGradeStatusID.Contains(Status) OrElse GameSaveOperator.TaoistHeartLevelEffectID.Contains(Status) OrElse _GBInfo.IDTaoistHeartSkillInfo.Values.ToList.Contains(Status) Then
-                NonTaoistHeartBasedStatus.Add(Status)
+                TaoistHeartBasedStatus.Add(Status)
             End If
         Next
-        For Each Status As Integer In NonTaoistHeartBasedStatus
+        For Each Status As Integer In TaoistHeartBasedStatus
             _StatusInfo.RemoveByID(Status)
         Next
 
@@ -296,7 +295,7 @@ Partial Public Class UnitProperties
         Dim UnitTypeIndex As Integer = sender.Name.Replace("rbUnitType_", "")
 
         '修改原则：保证玩家自行添加的NPC气运不被移除清除
-        Dim ActiveChangeActivity As New List(Of String)
+        Dim TalentAddLucks As New List(Of String)
         '将现有列表清空
         PlayerInfo.NPCAddLucks.Clear()
 
@@ -318,7 +317,7 @@ Partial Public Class UnitProperties
                 If GradeID > 1 Then
                     Dim TalentStatus As String = "700001 - 妖术入门"
                     For i As Integer = 2 To GradeID
-                        ActiveChangeActivity.Add(TalentStatus)
+                        TalentAddLucks.Add(TalentStatus)
                         PlayerInfo.NPCAddLucks.Add(700001)
                     Next
                 End If
@@ -339,7 +338,7 @@ Partial Public Class UnitProperties
         ' that adds talent statuses.
         _TalentType = UnitTypeIndex
 
-        ActiveNPCAddLuckModify(ActiveChangeActivity, True)
+        ActiveNPCAddLuckModify(TalentAddLucks, True)
 
     End Sub
 

@@ -315,29 +315,29 @@ Partial Public Class UnitProperties
 
 			' The difference between the two grade IDs is how many add-luck entries are added
 			' or removed.
-			Dim gdi As Integer = Common.GameSaveOperator.GetGradeID(_Orginal_Grade_Index)
-			Dim gdii As Integer = Common.GameSaveOperator.GetGradeID(sender.SelectedIndex + 1)
-			Dim galSI As Integer = 0
+			Dim oldGradeID As Integer = Common.GameSaveOperator.GetGradeID(_Orginal_Grade_Index)
+			Dim newGradeID As Integer = Common.GameSaveOperator.GetGradeID(sender.SelectedIndex + 1)
+			Dim addLuckIdx As Integer = 0
 			If IsPlayer Then
 				Dim allname As New List(Of String)
 				PlayerInfo.ExistAddLucks.Clear()
-				ParsePlayerAddLucks(JInfo, allname, Nothing, galSI)
-				If gdii > gdi Then
+				ParsePlayerAddLucks(JInfo, allname, Nothing, addLuckIdx)
+				If newGradeID > oldGradeID Then
 					'要增加等级
-					galSI += 2 '跳过第二组强制设置；
-					' New 700001 entries get keys from galSI + 3 upward; e.g. galSI 4 with gdi
-					' 3 and gdii 5 adds keys 7 and 8.
-					For i = 1 To gdii - gdi
+					addLuckIdx += 2 '跳过第二组强制设置；
+					' New 700001 entries get keys from addLuckIdx + 3 upward; e.g. addLuckIdx 4 with
+					' oldGradeID 3 and newGradeID 5 adds keys 7 and 8.
+					For i = 1 To newGradeID - oldGradeID
 						allname.Add("700001 - 妖术入门")
-						PlayerInfo.ExistAddLucks.Add(galSI + i, 700001)
+						PlayerInfo.ExistAddLucks.Add(addLuckIdx + i, 700001)
 					Next
 				Else
-					galSI -= 1
-					' Removes gdi - gdii entries from the end, walking backwards so lower
-					' indices stay valid; e.g. galSI 6, gdi 5, gdii 3 removes indices 5 then
-					' 4. The key at the same position in ExistAddLucks is removed, so both
+					addLuckIdx -= 1
+					' Removes oldGradeID - newGradeID entries from the end, walking backwards so lower
+					' indices stay valid; e.g. addLuckIdx 6, oldGradeID 5, newGradeID 3 removes indices 5
+					' then 4. The key at the same position in ExistAddLucks is removed, so both
 					' must stay in the same order.
-					For i = galSI To galSI - (gdi - gdii) + 1 Step -1
+					For i = addLuckIdx To addLuckIdx - (oldGradeID - newGradeID) + 1 Step -1
 						allname.RemoveAt(i)
 						PlayerInfo.ExistAddLucks.Remove(PlayerInfo.ExistAddLucks.Keys.ToList()(i))
 					Next
@@ -355,18 +355,18 @@ Partial Public Class UnitProperties
 					'强制种族
 					Dim allname As New List(Of String)
 					PlayerInfo.NPCAddLucks.Clear()
-					ParseNPCAddLucks(JInfo, allname, Nothing, galSI)
+					ParseNPCAddLucks(JInfo, allname, Nothing, addLuckIdx)
 
-					If gdii > gdi Then
+					If newGradeID > oldGradeID Then
 						'要增加等级
-						For i = 1 To gdii - gdi
+						For i = 1 To newGradeID - oldGradeID
 							allname.Add("700001 - 妖术入门")
 							PlayerInfo.NPCAddLucks.Add(700001)
 						Next
 					Else
-						galSI -= 1
+						addLuckIdx -= 1
 						'需要减少等级
-						For i = galSI To galSI - (gdi - gdii) + 1 Step -1
+						For i = addLuckIdx To addLuckIdx - (oldGradeID - newGradeID) + 1 Step -1
 							allname.RemoveAt(i)
 							PlayerInfo.NPCAddLucks.RemoveAt(i)
 						Next
@@ -418,7 +418,7 @@ Partial Public Class UnitProperties
 		RefreshSkillList()
 	End Sub
 
-	Private Sub SkillModiend(ifbtn As Boolean) Handles siSkillInfo.OnSkillModified
+	Private Sub SkillModifyEnd(ifbtn As Boolean) Handles siSkillInfo.OnSkillModified
 		If Not siSkillInfo.IfChanged _
 			Then Return
 		' Round-tripping through JObject stores an independent copy, so later edits in the
@@ -574,17 +574,17 @@ Partial Public Class UnitProperties
 
 	''' <summary>
 	''' Returns True when an equipped inner function shares the first two category digits with
-	''' siff.
+	''' sif.
 	''' </summary>
-	Private Function CheckExistInnerFunctions(siff As SkillHelper.SkillDetail) As Boolean
-		Dim daHID As String = Strings.Left(CType(siff.SkillData.Values(4), String), 2)
+	Private Function CheckExistInnerFunctions(sif As SkillHelper.SkillDetail) As Boolean
+		Dim cataPrefix As String = Strings.Left(CType(sif.SkillData.Values(4), String), 2)
 		For Each InnFun As String In _EquipedSkills.InnerFunctions
 			If String.IsNullOrEmpty(InnFun) _
 				Then
 				Continue For
 			End If
 			Dim tSif As SkillHelper.SkillDetail = _UnitSkillInfos(InnFun)
-			If tSif.SkillData.Values(4).ToString.StartsWith(daHID) _
+			If tSif.SkillData.Values(4).ToString.StartsWith(cataPrefix) _
 				Then Return True
 		Next
 

@@ -176,8 +176,8 @@ Module modMain
         If index >= 0 AndAlso index < CType(sender, ListBox).Items.Count Then
 
             '绘制文字区域背景,Violet紫色,AliceBlue浅蓝
-            Dim itemWidgth = If(isSeleced, Color.Violet, Color.AliceBlue)
-            Dim itemBrush As New SolidBrush(itemWidgth)
+            Dim itemColor = If(isSeleced, Color.Violet, Color.AliceBlue)
+            Dim itemBrush As New SolidBrush(itemColor)
             e.Graphics.FillRectangle(itemBrush, e.Bounds)
 
             '绘制文本
