@@ -7,12 +7,11 @@ Imports EnumaElish.Libs.UnitAssist
 Imports EnumaElish.Libs.UnitItem
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
-Imports ObjectListView
+Imports BrightIdeasSoftware
 
 Partial Public Class UnitProperties
     Inherits UserControl
 
-    '关系街编辑功能需要
     '关系街编辑功能需要
 
     Private Sub ChangeNowRelation(OldOne As String, NewOne As String)
@@ -490,7 +489,7 @@ Private Sub tvRelationship_MouseDoubleClick(sender As Object, e As MouseEventArg
                 Case 7 '伴侣
                     targetUUID = _RelationShip.Married
                     RaiseEvent OnUnitEditCallFromRelationShip(targetUUID)
-                Case 11 '逆天改命
+                Case 11 '亲密度
 
                 Case Else
                     RaiseEvent OnUnitEditCallFromRelationShip(_RelationShip.Infos(_Editing_Relationship_Node.Parent.Index)(_Editing_Relationship_Node.Index))

@@ -194,12 +194,12 @@ Partial Public Class UnitProperties
     Dim _Currencies As List(Of Integer) = New List(Of Integer) From {10001, 10011, 10041}
     Dim _CurrencyCount As Integer = 0
     ''' <summary>
-    ''' Takes its starting value from _BaseInvSize when the control is constructed.
-    ''' </summary>
-    ''' <summary>
     ''' Bag slots of a unit without a storage ring.
     ''' </summary>
     Const _BaseInvSize As Integer = 40
+    ''' <summary>
+    ''' Takes its starting value from _BaseInvSize when the control is constructed.
+    ''' </summary>
     Dim _TotalInvSize As Integer = _BaseInvSize
     Dim _School_Id As String
     Dim _Orginal_Grade_Index As Integer = 0

@@ -36,9 +36,8 @@ Module modMain
 
         Dim nUnicode As Integer = AscW(c)
 
-        ' Only &H4E00 to 40869 (&H9FA5) count as Chinese, so full-width punctuation counts as
-        ' width 1.
-        Return nUnicode >= &H4E00 AndAlso nUnicode <= 40869
+        ' Only &H4E00 to &H9FA5 count as Chinese, so full-width punctuation counts as width 1.
+        Return nUnicode >= &H4E00 AndAlso nUnicode <= &H9FA5
 
     End Function
 
