@@ -1,6 +1,5 @@
 Imports System.Globalization
 Imports ELCL = EnumaElish.Libs.Common
-Imports XmlElementInfo = System.Collections.Generic.KeyValuePair(Of String, System.Collections.Generic.Dictionary(Of String, String))
 
 Partial Public Class UnitProperties
     Inherits System.Windows.Forms.UserControl
